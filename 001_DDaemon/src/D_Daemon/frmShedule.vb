@@ -1,0 +1,189 @@
+Namespace D_Daemon
+Public Class frmShedule
+    Public JobID As Long
+    Public SheduleID As Long
+    Public TypeJob As String
+    Public Sub New()
+        InitializeComponent()
+        ' Must follow InitializeComponent, which adds the items; index 2 selects minutes, so the
+        ' default postponement is 10 minutes.
+        Me.PeriodComboBox.SelectedIndex = 2
+        Me.DatePicker.Enabled = False
+        ' The setting is a percentage, so 80 gives 0.8.
+        Me.Opacity = (DDSetting.opacity) / 100.0R
+        ' Must stay within Minimum 1 and Maximum 999, or NumericUpDown throws.
+        Me.AmountNumericUpDown.Value = 10
+
+    End Sub
+    Public Property ShID() As Long
+        Get
+            Return SheduleID
+        End Get
+        Set(ByVal value As Long)
+            SheduleID = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' Both radio buttons share one group box, so unchecking the first also fires this handler,
+    ''' which covers both states.
+    ''' </summary>
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FirstRadioButton.CheckedChanged
+        If Me.FirstRadioButton.Checked = True Then
+            Me.AmountNumericUpDown.Enabled = True
+            Me.PeriodComboBox.Enabled = True
+            Me.DatePicker.Enabled = False
+        Else
+            Me.AmountNumericUpDown.Enabled = False
+            Me.PeriodComboBox.Enabled = False
+            Me.DatePicker.Enabled = True
+        End If
+    End Sub
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitButton.Click
+        Me.Close()
+    End Sub
+    Private Sub btnDirectum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DirectumButton.Click
+        My.Forms.frmProgressBar.Show()
+        Dim WP As New BrivaVio.WorkPoint(DDSetting.SQLServer.Trim, DDSetting.DataBase.Trim, DDSetting.TrastedConnection, UserName)
+        If Not WP.OpenMainWindow(EntryKey) Then
+            Me.Activate()
+            MessageBox.Show(WP.LastError)
+
+        End If
+        WP = Nothing
+        If TrayApp = False Then
+            ' The second Collect reclaims objects whose finalizers ran during the wait; this is
+            ' skipped when TrayApp is True.
+            System.GC.Collect()
+            System.GC.WaitForPendingFinalizers()
+            System.GC.Collect()
+        End If
+        ' This form closes whether or not the main window opened, unlike the Open button.
+        Me.Close()
+
+    End Sub
+    Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenButton.Click
+        My.Forms.frmProgressBar.Show()
+        My.Forms.frmProgressBar.Refresh()
+        Dim WP As New BrivaVio.WorkPoint(DDSetting.SQLServer.Trim, DDSetting.DataBase.Trim, DDSetting.TrastedConnection, UserName)
+        ' Only this exact type text opens the job form; any other value opens the task form.
+        If TypeJob = "Новые задания" Then
+            ' Convert.ToInt32 throws OverflowException when JobID is outside the Int32 range.
+            If Not WP.OpenJobForm(System.Convert.ToInt32(Me.JobID), EntryKey) Then
+                Me.Activate()
+                MessageBox.Show(WP.LastError)
+            End If
+        Else
+            If Not WP.OpenTaskForm(System.Convert.ToInt32(Me.JobID), EntryKey) Then
+                Me.Activate()
+                MessageBox.Show(WP.LastError)
+            End If
+        End If
+        WP = Nothing
+        If TrayApp = False Then
+            System.GC.Collect()
+            System.GC.WaitForPendingFinalizers()
+            System.GC.Collect()
+        End If
+    End Sub
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
+        Dim DP As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
+        Dim DBcon As New SqlClient.SqlConnection
+        ApplyConnectionString(DBcon)
+        If Not DP.DeleteNotification(DBcon, CInt(Me.SheduleID)) Then
+            MsgBox(DP.LastError, MsgBoxStyle.Critical, "Внимание!")
+        End If
+        ' The list is refreshed even when the delete failed.
+        CleanNotifications()
+        Me.Close()
+    End Sub
+    Private Sub btnShedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SheduleButton.Click
+        Dim Z As Date
+        Z = Now
+        If Me.FirstRadioButton.Checked = True Then
+            ' The index follows the item order Дней, Часов, Минут; for example, at 14:50 with 10
+            ' and index 2, Z becomes 15:00.
+            Select Case Me.PeriodComboBox.SelectedIndex
+                Case 0
+                    Z = DateAdd(DateInterval.Day, Me.AmountNumericUpDown.Value, Z)
+                Case 1
+                    Z = DateAdd(DateInterval.Hour, Me.AmountNumericUpDown.Value, Z)
+                Case 2
+                    Z = DateAdd(DateInterval.Minute, Me.AmountNumericUpDown.Value, Z)
+            End Select
+            Dim DP As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
+            Dim DBcon As New SqlClient.SqlConnection
+            ApplyConnectionString(DBcon)
+            If Not DP.UpdateNotificationtDate(DBcon, CInt(Me.SheduleID), Z) Then
+                MsgBox(DP.LastError, MsgBoxStyle.Critical, "Внимание!")
+            End If
+        Else
+            Dim DP As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
+            Dim DBcon As New SqlClient.SqlConnection
+            ApplyConnectionString(DBcon)
+            If Not DP.UpdateNotificationtDate(DBcon, CInt(Me.SheduleID), Me.DatePicker.Value) Then
+                MsgBox(DP.LastError, MsgBoxStyle.Critical, "Внимание!")
+            End If
+        End If
+        CleanNotifications()
+
+        Me.Close()
+    End Sub
+    Private Sub CleanNotifications()
+        ' With the Shedule setting off, the reminder list is not refreshed at all.
+        If DDSetting.Shedule Then
+            ' Versions are reloaded from CurrentEntryParams before building the ServicePoint.
+            ClientVersion = CurrentEntryParams.ClientVersion
+            ServerVersion = CurrentEntryParams.ServerVersion
+            Dim SH As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
+            Dim DBcon As New SqlClient.SqlConnection
+            ApplyConnectionString(DBcon)
+            Dim dt As DataTable = SH.GetShowedNotification(DBcon, ProfileId)
+
+            Dim OpenForm As Boolean = True
+            ' Looks the list form up by its Name rather than its type, so ListSheduleForm is
+            ' reused only while a form named "frmListShedule" is open.
+            For i As Integer = 1 To Application.OpenForms.Count
+                If Application.OpenForms(i - 1).Name = "frmListShedule" Then
+                    OpenForm = False
+                    Exit For
+                End If
+            Next
+
+            If OpenForm = True Then
+
+                Dim NewList As New frmListShedule
+
+                For i As Integer = 1 To dt.Rows.Count
+                    Dim RIDS As Janus.Windows.GridEX.GridEXRow = NewList.GetGridEX.AddItem
+                    RIDS.BeginEdit()
+                    RIDS.Cells("JobID").Value = dt.Rows(i - 1).Item("Data")
+                    RIDS.Cells("Name").Value = dt.Rows(i - 1).Item("Shedule")
+                    RIDS.Cells("Company").Value = dt.Rows(i - 1).Item("Compay")
+                    RIDS.Cells("Time").Value = dt.Rows(i - 1).Item("Time")
+                    RIDS.Cells("ID").Value = dt.Rows(i - 1).Item("Data")
+                    RIDS.Cells("TypeJob").Value = dt.Rows(i - 1).Item("Type")
+                    RIDS.EndEdit()
+                Next
+                ' Stored before Show so later refreshes find and reuse this instance.
+                ListSheduleForm = NewList
+                NewList.Show()
+            Else
+                ' Clears the grid first, so the shown rows match dt exactly, including when dt is
+                ' empty.
+                ListSheduleForm.GetGridEX.ClearItems()
+                For i As Integer = 1 To dt.Rows.Count
+                    Dim RIDS As Janus.Windows.GridEX.GridEXRow = ListSheduleForm.GetGridEX.AddItem
+                    RIDS.BeginEdit()
+                    RIDS.Cells("JobID").Value = dt.Rows(i - 1).Item("Data")
+                    RIDS.Cells("Name").Value = dt.Rows(i - 1).Item("Shedule")
+                    RIDS.Cells("Company").Value = dt.Rows(i - 1).Item("Compay")
+                    RIDS.Cells("Time").Value = dt.Rows(i - 1).Item("Time")
+                    RIDS.Cells("ID").Value = dt.Rows(i - 1).Item("Data")
+                    RIDS.Cells("TypeJob").Value = dt.Rows(i - 1).Item("Type")
+                    RIDS.EndEdit()
+                Next
+            End If
+        End If
+    End Sub
+End Class
+End Namespace
