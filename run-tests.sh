@@ -1,17 +1,24 @@
 #!/usr/bin/env bash
-# Builds every part and runs all tests under Mono; prints "N passed, N failed" last.
+# Builds every part and runs all tests under Mono against the SQL Server stand-in (started here
+# on this machine and stopped at the end); prints "N passed, N failed" last.
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 RUNNER="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-TESTS=(002_BrivaVio/tests/BrivaVio.Tests.csproj)
-for p in "${TESTS[@]}"; do
+PROJECTS=(stubs/SqlServer/SqlServer.csproj 001_DDaemon/src/App.vbproj
+          002_BrivaVio/tests/BrivaVio.Tests.csproj 001_DDaemon/tests/D_Daemon.Tests.vbproj)
+for p in "${PROJECTS[@]}"; do
   dotnet build "$p" -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 done
 mkdir -p out
-DLLS=(002_BrivaVio/tests/bin/Debug/net48/BrivaVio.Tests.dll)
-run() { if [ -z "${DISPLAY:-}" ]; then xvfb-run -a "$@"; else "$@"; fi; }
-run mono "$RUNNER" "${DLLS[@]}" -xml out/results.xml -noshadow -parallel none
+dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 1433 > out/sqlserver.log 2>&1 &
+SQLPID=$!
+trap 'kill $SQLPID 2>/dev/null; wait $SQLPID 2>/dev/null' EXIT
+for i in $(seq 1 100); do grep -q "listening" out/sqlserver.log && break; sleep 0.2; done
+DLLS=(002_BrivaVio/tests/bin/Debug/net48/BrivaVio.Tests.dll 001_DDaemon/tests/bin/Debug/net48/D_Daemon.Tests.dll)
+rm -f out/results.xml
+if [ -z "${DISPLAY:-}" ]; then RUN=(xvfb-run -a); else RUN=(); fi
+"${RUN[@]}" mono "$RUNNER" "${DLLS[@]}" -xml out/results.xml -noshadow -parallel none
 rc=$?
 passed=0; failed=0
 for a in $(grep -o '<assembly [^>]*>' out/results.xml | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*'); do passed=$((passed + a)); done
