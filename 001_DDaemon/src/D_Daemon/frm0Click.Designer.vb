@@ -45,7 +45,7 @@ Partial Class frm0Click
         '
         'ProductLogo
         '
-        Me.ProductLogo.Image = ImageResources.alumni
+        Me.ProductLogo.Image = My.Resources.alumni
         Me.ProductLogo.Location = New System.Drawing.Point(61, 12)
         Me.ProductLogo.Name = "PictureBox2"
         Me.ProductLogo.Size = New System.Drawing.Size(64, 64)
@@ -55,7 +55,7 @@ Partial Class frm0Click
         '
         'BrandLogo
         '
-        Me.BrandLogo.Image = ImageResources.logo_small
+        Me.BrandLogo.Image = My.Resources.logo_small
         Me.BrandLogo.Location = New System.Drawing.Point(12, 82)
         Me.BrandLogo.Name = "PictureBox1"
         Me.BrandLogo.Size = New System.Drawing.Size(163, 48)

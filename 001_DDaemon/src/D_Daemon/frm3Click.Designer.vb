@@ -45,7 +45,7 @@ Partial Class frm3Click
         '
         'PictureBox2
         '
-        Me.PictureBox2.Image = ImageResources.logo_128x128
+        Me.PictureBox2.Image = My.Resources.logo_128x128
         Me.PictureBox2.Location = New System.Drawing.Point(61, 12)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(64, 64)
@@ -65,7 +65,7 @@ Partial Class frm3Click
         '
         'BannerPictureBox
         '
-        Me.BannerPictureBox.Image = ImageResources.T247_Splash_Graphic
+        Me.BannerPictureBox.Image = My.Resources.T247_Splash_Graphic
         Me.BannerPictureBox.Location = New System.Drawing.Point(12, 82)
         Me.BannerPictureBox.Name = "PictureBox1"
         Me.BannerPictureBox.Size = New System.Drawing.Size(163, 48)

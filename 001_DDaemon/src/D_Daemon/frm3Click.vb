@@ -25,7 +25,7 @@ Public Class frm3Click
 	End Sub
 
 	Private Sub frm3Click_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		WebsiteLinkLabel.Text = AppInfo.Instance.Info.Copyright
+		WebsiteLinkLabel.Text = My.Application.Info.Copyright
 	End Sub
 
 

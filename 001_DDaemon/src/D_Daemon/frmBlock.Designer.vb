@@ -124,7 +124,7 @@ Partial Class frmBlock
         '
         'LogoPictureBox
         '
-        Me.LogoPictureBox.Image = ImageResources.logobig
+        Me.LogoPictureBox.Image = My.Resources.logobig
         Me.LogoPictureBox.Location = New System.Drawing.Point(39, 12)
         Me.LogoPictureBox.Name = "LogoPictureBox"
         Me.LogoPictureBox.Size = New System.Drawing.Size(100, 100)
@@ -134,7 +134,7 @@ Partial Class frmBlock
         '
         'BannerPictureBox
         '
-        Me.BannerPictureBox.BackgroundImage = ImageResources.D_Daemon_Logo_klein
+        Me.BannerPictureBox.BackgroundImage = My.Resources.D_Daemon_Logo_klein
         Me.BannerPictureBox.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.BannerPictureBox.Location = New System.Drawing.Point(14, 114)
         Me.BannerPictureBox.Name = "PictureBox1"
@@ -144,7 +144,7 @@ Partial Class frmBlock
         '
         'HelpButton
         '
-        Me.HelpButton.BackgroundImage = ImageResources.help_about
+        Me.HelpButton.BackgroundImage = My.Resources.help_about
         Me.HelpButton.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.HelpButton.Location = New System.Drawing.Point(327, 12)
         Me.HelpButton.Name = "btnHelp"

@@ -57,7 +57,7 @@ Partial Class frmLogin
         '
         'LogoPictureBox
         '
-        Me.LogoPictureBox.Image = ImageResources.User_cCredentials
+        Me.LogoPictureBox.Image = My.Resources.User_cCredentials
         Me.LogoPictureBox.Location = New System.Drawing.Point(32, 23)
         Me.LogoPictureBox.Name = "LogoPictureBox"
         Me.LogoPictureBox.Size = New System.Drawing.Size(100, 100)
@@ -161,7 +161,7 @@ Partial Class frmLogin
         '
         'btnHelp
         '
-        Me.btnHelp.BackgroundImage = ImageResources._50x50
+        Me.btnHelp.BackgroundImage = My.Resources._50x50
         Me.btnHelp.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.btnHelp.Location = New System.Drawing.Point(401, 4)
         Me.btnHelp.Name = "btnHelp"
@@ -191,7 +191,7 @@ Partial Class frmLogin
         '
         'PictureBox1
         '
-        Me.PictureBox1.BackgroundImage = ImageResources.frame
+        Me.PictureBox1.BackgroundImage = My.Resources.frame
         Me.PictureBox1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.PictureBox1.Location = New System.Drawing.Point(7, 125)
         Me.PictureBox1.Name = "PictureBox1"
