@@ -342,13 +342,12 @@ namespace BrivaVio
             _LastError = string.Empty;
             object DirectumApp = null;
 
-            // GetTypeFromProgID returns null for an unregistered ProgID. CreateInstance then
-            // throws, and that failure is reported under the ProgID name.
-            Type tDirObj = Type.GetTypeFromProgID("SBRte.Application");
+            // CreateObject throws when no class has this ProgID, and that failure is reported
+            // under the ProgID name.
             string ItemName = string.Empty;
             try
             {
-                DirectumApp = Activator.CreateInstance(tDirObj);
+                DirectumApp = Microsoft.VisualBasic.Interaction.CreateObject("SBRte.Application");
             }
             catch (Exception exc)
             {
@@ -457,22 +456,12 @@ namespace BrivaVio
             DirObject = null;
             DirLogon = null;
 
-            Type tDirObj = null;
             string ItemName = string.Empty;
-            try
-            {
-                tDirObj = Type.GetTypeFromProgID("SBLogon.LoginPoint");
-            }
-            catch (Exception exc)
-            {
-                _LastError = GenerateErrorMsg("SBLogon.LoginPoint", ItemTypes.IsObject, exc);
-            }
-
             if (_LastError == string.Empty)
             {
                 try
                 {
-                    DirLogon = Activator.CreateInstance(tDirObj);
+                    DirLogon = Microsoft.VisualBasic.Interaction.CreateObject("SBLogon.LoginPoint");
                 }
                 catch (Exception exc)
                 {

@@ -516,25 +516,14 @@ namespace BrivaVio
             }
 
             // паттерн попытки запуска объекта UIntegr.
-            Type tUIntegr = null;
             object o = null;
-            try
-            {
-                // GetTypeFromProgID returns null when the ProgID is not registered. The following
-                // CreateInstance then throws and reports the failure.
-                tUIntegr = Type.GetTypeFromProgID("UnifiedISBuilderIntegrationLibrary.Connect");
-            }
-            catch (Exception exc)
-            {
-                _LastError = GenerateErrorMsg("UnifiedISBuilderIntegrationLibrary.Connect", ItemTypes.IsObject, exc);
-            }
 
             // Создание экземпляра объекта UIntegr.
             if (_LastError == string.Empty)
             {
                 try
                 {
-                    o = Activator.CreateInstance(tUIntegr);
+                    o = Microsoft.VisualBasic.Interaction.CreateObject("UnifiedISBuilderIntegrationLibrary.Connect");
                 }
                 catch (Exception exc)
                 {
