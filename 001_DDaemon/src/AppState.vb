@@ -58,6 +58,10 @@ Module AppState
     Public LoadCount, SaveCount, ErrorCount, WarnCount, SkipCount, RetryLimitCount As Integer
     Public LastRunAt, LastCheckAt, LastFlushAt, LastSaveAt, LastNotifyAt, LastUpdateAt As DateTime
     Public DataFilePath As String
+    ''' <summary>
+    ''' Program-wide flags, False unless set.
+    ''' </summary>
+    Public gDebug, TrayApp As Boolean
 #End Region
 
 #Region "Create Shedule"
@@ -219,8 +223,8 @@ Module AppState
         Dim rstJobLogData As DataSetMain.SheduleDataTable
         Dim objJQLog As IdLookupTableAdapter
         Dim lsDatabase As String
-        Dim lsSQLServer As String = AppSettings.Default.SQLServer.Trim
-        lsDatabase = AppSettings.Default.DataBase.Trim
+        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
+        lsDatabase = My.Settings.DataBase.Trim
         objJQLog = New IdLookupTableAdapter
         rstJobLogData = New DataSetMain.SheduleDataTable
         ' liStep records the last step reached, so the error balloon can say where a refresh
@@ -265,8 +269,8 @@ Module AppState
             Next
             ' Schedule notices are checked only when the Shedule setting is on and either no
             ' JobQueue process is running or the notice list form is open.
-            If llCheckFlush = True And AppSettings.Default.Shedule = True Then
-                Dim DirConn As New BrivaVio.EntryPoint(AppSettings.Default.SQLServer.Trim, AppSettings.Default.DataBase.Trim, AppSettings.Default.TrastedConnection, UserName)
+            If llCheckFlush = True And My.Settings.Shedule = True Then
+                Dim DirConn As New BrivaVio.EntryPoint(My.Settings.SQLServer.Trim, My.Settings.DataBase.Trim, My.Settings.TrastedConnection, UserName)
                 ' CurrentEntryParams must already be set by LoadEntryParams. If it is Nothing this
                 ' line throws, and the refresh fails at step 4.
                 ClientVersion = CurrentEntryParams.ClientVersion
@@ -281,7 +285,7 @@ Module AppState
                 ' list form reference, go into one list form instead.
                 If rstVerify.Rows.Count < 7 And ListSheduleForm Is Nothing Then
                     For i = 1 To rstVerify.Rows.Count
-                        ShowSheduleForm(rstVerify.Rows(i - 1).Item("Options"), rstVerify.Rows(i - 1).Item("Date"), rstVerify.Rows(i - 1).Item("ShID"), rstVerify.Rows(i - 1).Item("JobID"), rstVerify.Rows(i - 1).Item("TypeJob"))
+                        ShowSheduleForm(rstVerify.Rows(i - 1).Item("WrkSubject"), rstVerify.Rows(i - 1).Item("SuspendTime"), rstVerify.Rows(i - 1).Item("XRecID"), rstVerify.Rows(i - 1).Item("SourceId"), rstVerify.Rows(i - 1).Item("SourceType"))
                     Next
                 Else
                     ' ListSheduleForm may still refer to a closed form, so the open forms are
@@ -300,12 +304,11 @@ Module AppState
                         For i = 1 To rstVerify.Rows.Count
                             Dim row As Janus.Windows.GridEX.GridEXRow = FormSNO.GetGridEX.AddItem()
                             row.BeginEdit()
-                            row.Cells("ShID").Value = rstVerify.Rows(i - 1).Item("ShID")
-                            row.Cells("Options").Value = rstVerify.Rows(i - 1).Item("Options")
-                            row.Cells("Date").Value = rstVerify.Rows(i - 1).Item("Date")
-                            row.Cells("TypeJob").Value = rstVerify.Rows(i - 1).Item("JobID")
-                            row.Cells("ShIDa").Value = rstVerify.Rows(i - 1).Item("ShID")
-                            row.Cells("Exporting").Value = rstVerify.Rows(i - 1).Item("TypeJob")
+                            row.Cells("lngInterval").Value = rstVerify.Rows(i - 1).Item("XRecID")
+                            row.Cells("uniqueName").Value = rstVerify.Rows(i - 1).Item("WrkSubject")
+                            row.Cells("dtExecute").Value = rstVerify.Rows(i - 1).Item("SuspendTime")
+                            row.Cells("agendaLancement").Value = rstVerify.Rows(i - 1).Item("SourceId")
+                            row.Cells("strAgendaStatus").Value = rstVerify.Rows(i - 1).Item("SourceType")
                             row.EndEdit()
                         Next
                         ListSheduleForm = FormSNO
@@ -315,12 +318,11 @@ Module AppState
                         For i = 1 To rstVerify.Rows.Count
                             Dim row As Janus.Windows.GridEX.GridEXRow = ListSheduleForm.GetGridEX.AddItem()
                             row.BeginEdit()
-                            row.Cells("ShID").Value = rstVerify.Rows(i - 1).Item("ShID")
-                            row.Cells("Options").Value = rstVerify.Rows(i - 1).Item("Options")
-                            row.Cells("Date").Value = rstVerify.Rows(i - 1).Item("Date")
-                            row.Cells("TypeJob").Value = rstVerify.Rows(i - 1).Item("JobID")
-                            row.Cells("ShIDa").Value = rstVerify.Rows(i - 1).Item("ShID")
-                            row.Cells("Exporting").Value = rstVerify.Rows(i - 1).Item("TypeJob")
+                            row.Cells("lngInterval").Value = rstVerify.Rows(i - 1).Item("XRecID")
+                            row.Cells("uniqueName").Value = rstVerify.Rows(i - 1).Item("WrkSubject")
+                            row.Cells("dtExecute").Value = rstVerify.Rows(i - 1).Item("SuspendTime")
+                            row.Cells("agendaLancement").Value = rstVerify.Rows(i - 1).Item("SourceId")
+                            row.Cells("strAgendaStatus").Value = rstVerify.Rows(i - 1).Item("SourceType")
                             row.EndEdit()
                         Next
                     End If
@@ -368,7 +370,7 @@ Module AppState
                 liStep = 12
                 If AllJobsComplete = False Then
                     MainForm.TrayIcon.Text = MainForm.TrayIcon.Text & ". Waiting for: " & liRowsBN.ToString
-                    If AppSettings.Default.Animation Then
+                    If My.Settings.Animation Then
                         liStep = 13
 
                         inParent.AnimationTimer.Start()
@@ -376,7 +378,7 @@ Module AppState
                     End If
                     ' Without ShowNewOnly, every poll that finds a waiting job raises the balloon
                     ' again.
-                    If Not AppSettings.Default.ShowNewOnly Then
+                    If Not My.Settings.ShowNewOnly Then
                         liShowChanged = True
                     End If
 
@@ -384,7 +386,7 @@ Module AppState
                     liStep = 15
                     ' When every job is complete, the animation stops and the normal icon returns.
                     inParent.AnimationTimer.Stop()
-                    inParent.TrayIcon.Icon = ImageResources.GetIcon()
+                    inParent.TrayIcon.Icon = My.Resources.Stop_4
                     liStep = 16
                 End If
                 liStep = 17
@@ -395,7 +397,7 @@ Module AppState
                     ' With ShowNewOnly the balloon appears only when a waiting job (row 6 = 0) has
                     ' a key not found in the previous poll. Keys are compared as strings, so 5 and
                     ' "5" match.
-                    If AppSettings.Default.ShowNewOnly Then
+                    If My.Settings.ShowNewOnly Then
                         Dim liRowsT, liRowsBeforeT As Integer
                         liRowsT = CurrentJobs.GetLength(1)
                         liRowsBeforeT = PreviousJobs.GetLength(1)
@@ -430,7 +432,7 @@ Module AppState
                 ' With no jobs the buttons are disabled and the animation stops. PreviousJobs is
                 ' cleared, so the next non-empty poll treats its waiting jobs as new.
                 liStep = 21
-                inParent.TrayIcon.Icon = ImageResources.GetIcon()
+                inParent.TrayIcon.Icon = My.Resources.Stop_4
                 inParent.ListButton.Enabled = False
                 inParent.NewTasksMenuItem.Enabled = False
                 liStep = 22
@@ -466,8 +468,8 @@ Module AppState
             liStep = 30
             ' UpdateTime is in minutes; 5 gives 5 * 1000 * 60 = 300000 ms. Setting it here also
             ' ends a 5-second retry interval after a successful poll.
-            If inParent.UpdateTimer.Interval <> (AppSettings.Default.UpdateTime * 1000 * 60) Then
-                inParent.UpdateTimer.Interval = (AppSettings.Default.UpdateTime * 1000 * 60)
+            If inParent.UpdateTimer.Interval <> (My.Settings.UpdateTime * 1000 * 60) Then
+                inParent.UpdateTimer.Interval = (My.Settings.UpdateTime * 1000 * 60)
             End If
         Catch ex As Exception
             ' A failed refresh started with incurrentJob = True switches to a 5-second retry and
@@ -478,8 +480,8 @@ Module AppState
                 inParent.TrayIcon.ShowBalloonTip(1, "Computer: " & AppTitle, "Problem while Refreshing Information (step=" & liStep.ToString.Trim & "): " & ex.Message, ToolTipIcon.Error)
                 IsRetrying = False
                 RetryCount = 0
-                If inParent.UpdateTimer.Interval <> (AppSettings.Default.UpdateTime * 1000 * 60) Then
-                    inParent.UpdateTimer.Interval = (AppSettings.Default.UpdateTime * 1000 * 60)
+                If inParent.UpdateTimer.Interval <> (My.Settings.UpdateTime * 1000 * 60) Then
+                    inParent.UpdateTimer.Interval = (My.Settings.UpdateTime * 1000 * 60)
                 End If
             Else
                 inParent.UpdateTimer.Interval = 5000
@@ -526,20 +528,20 @@ Module AppState
         ' are never stored as the window layout.
         If (My.Forms.frmMain.WindowState <> FormWindowState.Minimized) Then
 
-            AppSettings.Default.WindowWith = My.Forms.frmMain.Width
-            AppSettings.Default.WindowHeight = My.Forms.frmMain.Height
-            AppSettings.Default.WindowTop = My.Forms.frmMain.Top
-            AppSettings.Default.WindowLeft = My.Forms.frmMain.Left
+            My.Settings.WindowWith = My.Forms.frmMain.Width
+            My.Settings.WindowHeight = My.Forms.frmMain.Height
+            My.Settings.WindowTop = My.Forms.frmMain.Top
+            My.Settings.WindowLeft = My.Forms.frmMain.Left
         End If
 
         If (My.Forms.frmMain.Visible) Then
-            AppSettings.Default.IsHidden = False
+            My.Settings.IsHidden = False
         Else
-            AppSettings.Default.IsHidden = True
+            My.Settings.IsHidden = True
         End If
 
         ' Settings are saved on every refresh, including one that failed.
-        AppSettings.Default.Save()
+        My.Settings.Save()
 
         ' The second Collect reclaims objects whose finalizers ran during
         ' WaitForPendingFinalizers.
@@ -560,8 +562,8 @@ Module AppState
         Dim rstJobLogData As DataSetMain.SheduleDataTable
         Dim objJQLog As IdLookupTableAdapter
         Dim lsDatabase As String
-        Dim lsSQLServer As String = AppSettings.Default.SQLServer.Trim
-        lsDatabase = AppSettings.Default.DataBase.Trim
+        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
+        lsDatabase = My.Settings.DataBase.Trim
         objJQLog = New IdLookupTableAdapter
         rstJobLogData = New DataSetMain.SheduleDataTable
         liStep = -1
@@ -588,14 +590,14 @@ Module AppState
             liStep = 4
             ' Here only the absence of a JobQueue process decides the notice check; an open list
             ' form does not.
-            If liGrupos.Length = 0 And AppSettings.Default.Shedule = True Then
+            If liGrupos.Length = 0 And My.Settings.Shedule = True Then
                 ApplyConnectionString(objJQLog.GetConnection)
                 liStep = 5
                 objJQLog.Fill2(rstJobLogData, ProfileId)
                 liStep = 6
                 For i = 1 To rstJobLogData.Rows.Count
 
-                    ShowSheduleForm(rstJobLogData.Rows(i - 1).Item("Options"), rstJobLogData.Rows(i - 1).Item("Date"), rstJobLogData.Rows(i - 1).Item("ShID"), rstJobLogData.Rows(i - 1).Item("JobID"), rstJobLogData.Rows(i - 1).Item("TypeJob"))
+                    ShowSheduleForm(rstJobLogData.Rows(i - 1).Item("WrkSubject"), rstJobLogData.Rows(i - 1).Item("SuspendTime"), rstJobLogData.Rows(i - 1).Item("XRecID"), rstJobLogData.Rows(i - 1).Item("SourceId"), rstJobLogData.Rows(i - 1).Item("SourceType"))
 
                 Next
                 liStep = 7
@@ -635,26 +637,26 @@ Module AppState
                 liStep = 12
                 If AllJobsComplete = False Then
                     MainForm.TrayIcon.Text = MainForm.TrayIcon.Text & ". Waiting for: " & liRowsBN.ToString
-                    If AppSettings.Default.Animation Then
+                    If My.Settings.Animation Then
                         liStep = 13
 
                         inParent.AnimationTimer.Start()
                         liStep = 14
                     End If
-                    If Not AppSettings.Default.ShowNewOnly Then
+                    If Not My.Settings.ShowNewOnly Then
                         liShowChanged = True
                     End If
 
                 Else
                     liStep = 15
                     inParent.AnimationTimer.Stop()
-                    inParent.TrayIcon.Icon = ImageResources.GetIcon()
+                    inParent.TrayIcon.Icon = My.Resources.Stop_4
                     liStep = 16
                 End If
                 liStep = 17
                 If Not PreviousJobs(0, 0) Is Nothing Then
                     liStep = 18
-                    If AppSettings.Default.ShowNewOnly Then
+                    If My.Settings.ShowNewOnly Then
                         Dim liRowsT, liRowsBeforeT As Integer
                         liRowsT = CurrentJobs.GetLength(1)
                         liRowsBeforeT = PreviousJobs.GetLength(1)
@@ -687,7 +689,7 @@ Module AppState
                 liStep = 20
             Else
                 liStep = 21
-                inParent.TrayIcon.Icon = ImageResources.GetIcon()
+                inParent.TrayIcon.Icon = My.Resources.Stop_4
                 inParent.ListButton.Enabled = False
                 inParent.NewTasksMenuItem.Enabled = False
                 liStep = 22
@@ -718,16 +720,16 @@ Module AppState
             IsRetrying = False
             RetryCount = 0
             liStep = 30
-            If inParent.UpdateTimer.Interval <> (AppSettings.Default.UpdateTime * 1000 * 60) Then
-                inParent.UpdateTimer.Interval = (AppSettings.Default.UpdateTime * 1000 * 60)
+            If inParent.UpdateTimer.Interval <> (My.Settings.UpdateTime * 1000 * 60) Then
+                inParent.UpdateTimer.Interval = (My.Settings.UpdateTime * 1000 * 60)
             End If
         Catch ex As Exception
             If Not incurrentJob Then
                 inParent.TrayIcon.ShowBalloonTip(1, "Computer: " & AppTitle, "Problem while Refreshing Information (step=" & liStep.ToString.Trim & "): " & ex.Message, ToolTipIcon.Error)
                 IsRetrying = False
                 RetryCount = 0
-                If inParent.UpdateTimer.Interval <> (AppSettings.Default.UpdateTime * 1000 * 60) Then
-                    inParent.UpdateTimer.Interval = (AppSettings.Default.UpdateTime * 1000 * 60)
+                If inParent.UpdateTimer.Interval <> (My.Settings.UpdateTime * 1000 * 60) Then
+                    inParent.UpdateTimer.Interval = (My.Settings.UpdateTime * 1000 * 60)
                 End If
             Else
                 inParent.UpdateTimer.Interval = 5000
@@ -785,9 +787,9 @@ Module AppState
     ''' </summary>
     Public Sub ApplyConnectionString(ByRef inSQLConnection As SqlClient.SqlConnection)
         Dim SQLServer, DataBase As String
-        SQLServer = AppSettings.Default.SQLServer.Trim
-        DataBase = AppSettings.Default.DataBase.Trim
-        Dim DataTemp As String = "Data Provider=SQLOLEDB.1;"
+        SQLServer = My.Settings.SQLServer.Trim
+        DataBase = My.Settings.DataBase.Trim
+        Dim DataTemp As String = "Data Source=" & SQLServer
         Dim Pass As String
         Dim determinePass As DDLaminaria.Personality
         determinePass = New DDLaminaria.Personality(EncryptedPassword)
@@ -808,9 +810,9 @@ Module AppState
     Public Function TestConnection() As Object
         Dim SQLServer, DataBase As String
         Dim DataBaseConnect As New SqlClient.SqlConnection
-        SQLServer = AppSettings.Default.SQLServer.Trim
-        DataBase = AppSettings.Default.DataBase.Trim
-        Dim DataTemp As String = "Data Provider=SQLOLEDB.1;"
+        SQLServer = My.Settings.SQLServer.Trim
+        DataBase = My.Settings.DataBase.Trim
+        Dim DataTemp As String = "Data Source=" & SQLServer
         Dim Pass As String
         Dim determinePass As DDLaminaria.Personality
         determinePass = New DDLaminaria.Personality(EncryptedPassword)
@@ -840,8 +842,8 @@ Module AppState
     ''' appended as the login.
     ''' </summary>
     Public Function BuildConnectionString() As String
-        Dim lsConnec As String = "workstation id=" & AppSettings.Default.SQLServer.Trim & ";packet size=4096;user id=sa;Initial Catalog=" & AppSettings.Default.DataBase.Trim
-        If AppSettings.Default.TrastedConnection Then
+        Dim lsConnec As String = "Data Source=" & My.Settings.SQLServer.Trim & ";packet size=4096;user id=sa;Initial Catalog=" & My.Settings.DataBase.Trim
+        If My.Settings.TrastedConnection Then
             lsConnec = lsConnec & ";Integrated Security=SSPI"
         Else
             lsConnec = lsConnec & ";User ID=" & UserName & ";Password=" & EntryKey & ";"
@@ -855,7 +857,7 @@ Module AppState
     ''' CurrentEntryParams is assigned before the check, so it is Nothing after a failure.
     ''' </summary>
     Public Sub LoadEntryParams(ByRef inError As Boolean)
-        Dim DirConn As New BrivaVio.EntryPoint(AppSettings.Default.SQLServer.Trim, AppSettings.Default.DataBase.Trim, AppSettings.Default.TrastedConnection, UserName)
+        Dim DirConn As New BrivaVio.EntryPoint(My.Settings.SQLServer.Trim, My.Settings.DataBase.Trim, My.Settings.TrastedConnection, UserName)
         inError = False
         Dim entryParams As Object
         entryParams = DirConn.GetEntryParams(EntryKey)
@@ -865,12 +867,11 @@ Module AppState
             inError = True
         Else
             ProductName = entryParams.ClientVersion
-            EncryptedPassword = entryParams.uid
-            DataFilePath = entryParams.FolderPath
-            AppTitle = entryParams.ComputerName
-            ' BRID goes through its string form into the Integer ProfileId; a non-numeric value
-            ' throws.
-            ProfileId = entryParams.BRID.ToString
+            EncryptedPassword = entryParams.UserID
+            DataFilePath = entryParams.StoredEDocumentPath
+            AppTitle = entryParams.UserFullName
+            ' UserID goes through its string form into the Integer ProfileId.
+            ProfileId = entryParams.UserID.ToString
             IsConfigLoaded = True
         End If
 
@@ -892,8 +893,8 @@ Module AppState
         Dim lstCrime As String
         Dim objCmd As Object
         Dim lsDatabase, lsKey As String
-        Dim lsSQLServer As String = AppSettings.Default.SQLServer.Trim
-        lsDatabase = AppSettings.Default.DataBase.Trim
+        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
+        lsDatabase = My.Settings.DataBase.Trim
         Dim lsUser As String = UserName
         lsKey = EntryKey
         brid = 0
@@ -988,7 +989,7 @@ Module AppState
         If lblnDB Then
             lblnDB = False
             Try
-                DataFilePath = IO.Path.GetTempPath & AppSettings.Default.SQLServer & "\" & AppSettings.Default.DataBase
+                DataFilePath = IO.Path.GetTempPath & My.Settings.SQLServer & "\" & My.Settings.DataBase
             Catch ex As Exception
                 inError = True
                 Exit Sub
@@ -1027,7 +1028,7 @@ Module AppState
 
     End Sub
     Public Sub ReloadEntryParams()
-        Dim DirConn As New BrivaVio.EntryPoint(AppSettings.Default.SQLServer.Trim, AppSettings.Default.DataBase.Trim, AppSettings.Default.TrastedConnection, UserName)
+        Dim DirConn As New BrivaVio.EntryPoint(My.Settings.SQLServer.Trim, My.Settings.DataBase.Trim, My.Settings.TrastedConnection, UserName)
 
         Dim entryParams As Object
         entryParams = DirConn.GetEntryParams(EntryKey)
@@ -1035,10 +1036,10 @@ Module AppState
             MessageBox.Show(DirConn.LastError)
         Else
             ProductName = entryParams.ClientVersion
-            EncryptedPassword = entryParams.uid
-            DataFilePath = entryParams.FolderPath
-            AppTitle = entryParams.ComputerName
-            ProfileId = entryParams.BRID.ToString
+            EncryptedPassword = entryParams.UserID
+            DataFilePath = entryParams.StoredEDocumentPath
+            AppTitle = entryParams.UserFullName
+            ProfileId = entryParams.UserID.ToString
             IsConfigLoaded = True
         End If
 
@@ -1065,8 +1066,8 @@ Module AppState
         Dim lstCrime As String
         Dim objCmd As Object
         Dim lsDatabase, lsKey As String
-        Dim lsSQLServer As String = AppSettings.Default.SQLServer.Trim
-        lsDatabase = AppSettings.Default.DataBase.Trim
+        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
+        lsDatabase = My.Settings.DataBase.Trim
         Dim lsUser As String = UserName
         lsKey = EntryKey
         brid = 0
@@ -1156,7 +1157,7 @@ Module AppState
         If lblnDB Then
             lblnDB = False
             Try
-                DataFilePath = IO.Path.GetTempPath & AppSettings.Default.SQLServer & "\" & AppSettings.Default.DataBase
+                DataFilePath = IO.Path.GetTempPath & My.Settings.SQLServer & "\" & My.Settings.DataBase
             Catch ex As Exception
                 MsgBox("Unable to build the data folder path: " & ex.Message, MsgBoxStyle.Critical)
                 Exit Sub
@@ -1197,8 +1198,8 @@ Module AppState
     ''' </summary>
     Public Sub ApplyLocalConnectionString(ByRef poConecction As SqlClient.SqlConnection)
         Dim SQLServer, DataBase As String
-        SQLServer = AppSettings.Default.SQLServer.Trim
-        DataBase = AppSettings.Default.DataBase.Trim
+        SQLServer = My.Settings.SQLServer.Trim
+        DataBase = My.Settings.DataBase.Trim
         Dim DataTemp As String = "Data Provider=SQLOLEDB.1;"
 
         If poConecction.State = ConnectionState.Open Then
@@ -1206,7 +1207,7 @@ Module AppState
         End If
 
         Dim DataBaseConnect As New SqlClient.SqlConnection
-        DataBaseConnect.ConnectionString = ("workstation id=" & SQLServer & ";packet size=4096;user id=sa;Initial Catalog=" & DataBase & "")
+        DataBaseConnect.ConnectionString = ("Data Source=" & SQLServer & ";packet size=4096;user id=sa;Initial Catalog=" & DataBase & "")
 
         poConecction = DataBaseConnect
     End Sub
@@ -1339,7 +1340,7 @@ Module AppState
         Try
             lsSQLServer = aDoc.CreateNavigator.SelectSingleNode("/TalbeNex/ItemArray/SQLServer").Value
             If Len(lsSQLServer) > 0 Then
-                AppSettings.Default.SQLServer = lsSQLServer
+                My.Settings.SQLServer = lsSQLServer
             End If
         Catch ex As Exception
 
@@ -1347,7 +1348,7 @@ Module AppState
         Try
             lsDatabase = aDoc.CreateNavigator.SelectSingleNode("/TalbeNex/ItemArray/DataBase").Value
             If Len(lsDatabase) > 0 Then
-                AppSettings.Default.DataBase = lsDatabase
+                My.Settings.DataBase = lsDatabase
             End If
         Catch ex As Exception
 
@@ -1358,9 +1359,9 @@ Module AppState
                 ' Only the exact upper-case "CHECKED" turns these options on; any other non-empty
                 ' value turns them off.
                 If lsTrasted = "CHECKED" Then
-                    AppSettings.Default.TrastedConnection = True
+                    My.Settings.TrastedConnection = True
                 Else
-                    AppSettings.Default.TrastedConnection = False
+                    My.Settings.TrastedConnection = False
                 End If
             End If
         Catch ex As Exception
@@ -1370,9 +1371,9 @@ Module AppState
             lsHide = aDoc.CreateNavigator.SelectSingleNode("/TalbeNex/ItemArray/HideInTray").Value
             If Len(lsHide) > 0 Then
                 If lsHide = "CHECKED" Then
-                    AppSettings.Default.HideInTray = True
+                    My.Settings.HideInTray = True
                 Else
-                    AppSettings.Default.HideInTray = False
+                    My.Settings.HideInTray = False
                 End If
             End If
         Catch ex As Exception
@@ -1382,9 +1383,9 @@ Module AppState
             lsHideOnClose = aDoc.CreateNavigator.SelectSingleNode("/TalbeNex/ItemArray/HideWhenClosing").Value
             If Len(lsHideOnClose) > 0 Then
                 If lsHideOnClose = "CHECKED" Then
-                    AppSettings.Default.HideWhenClosing = True
+                    My.Settings.HideWhenClosing = True
                 Else
-                    AppSettings.Default.HideWhenClosing = False
+                    My.Settings.HideWhenClosing = False
                 End If
             End If
         Catch ex As Exception
@@ -1396,9 +1397,9 @@ Module AppState
                 ' The rule is reversed here: only "UNCHECKED" turns the scheduler off, and any
                 ' other non-empty value turns it on.
                 If lsShedule = "UNCHECKED" Then
-                    AppSettings.Default.Shedule = False
+                    My.Settings.Shedule = False
                 Else
-                    AppSettings.Default.Shedule = True
+                    My.Settings.Shedule = True
                 End If
             End If
         Catch ex As Exception
@@ -1410,9 +1411,9 @@ Module AppState
                 ' The accepted range is 1 to 60 minutes, and other numbers fall back to 5. A
                 ' non-numeric value throws and leaves the setting unchanged.
                 If CInt(lsUpdateTime) > 0 And CInt(lsUpdateTime) <= 60 Then
-                    AppSettings.Default.UpdateTime = CInt(lsUpdateTime)
+                    My.Settings.UpdateTime = CInt(lsUpdateTime)
                 Else
-                    AppSettings.Default.UpdateTime = 5
+                    My.Settings.UpdateTime = 5
                 End If
 
             End If
@@ -1424,15 +1425,14 @@ Module AppState
             If Len(lsSUshowOnlyNewjobs) > 0 Then
                 ' Compared case-insensitively, and it can only switch the option on.
                 If UCase(lsSUshowOnlyNewjobs) = "CHECKED" Then
-                    AppFlags.NotifyWithNewJobs = True
-                    AppFlags.ChecktoNotifyWithNewJobs()
+                    My.Settings.ShowNewOnly = True
                 End If
 
             End If
         Catch ex As Exception
 
         End Try
-        AppSettings.Default.Save()
+        My.Settings.Save()
 
 
     End Sub
@@ -1479,17 +1479,17 @@ Module AppState
     ''' TimeFlush is returned whenever no database value is taken.
     ''' </summary>
     Public Function GetTimeFlush() As Integer
-        AppSettings.Default.Reload()
+        My.Settings.Reload()
 
 
         Dim pubCn As SqlClient.SqlConnection
-        Dim ReturnData As Integer = AppSettings.Default.TimeFlush
+        Dim ReturnData As Integer = My.Settings.TimeFlush
         pubCn = New SqlClient.SqlConnection
         Dim DirConn As DDLaminaria.Personality
         Dim lsAlert, lsDatabase, lsPass As String
-        Dim lsSQLServer As String = AppSettings.Default.SQLServer.Trim
-        lsDatabase = AppSettings.Default.DataBase.Trim
-        Dim lsDataTemp As String = "Data Provider=SQLOLEDB.1;"
+        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
+        lsDatabase = My.Settings.DataBase.Trim
+        Dim lsDataTemp As String = "Data Source=" & lsSQLServer
         DirConn = New DDLaminaria.Personality(EncryptedPassword)
         lsPass = DirConn.GetTalbeNexPassword
 
@@ -1500,8 +1500,8 @@ Module AppState
         Catch ex As Exception
             ' If the database cannot be opened, the stored value is returned and ChangeTimeFlush
             ' is set.
-            AppSettings.Default.ChangeTimeFlush = True
-            ReturnData = AppSettings.Default.TimeFlush
+            My.Settings.ChangeTimeFlush = True
+            ReturnData = My.Settings.TimeFlush
         End Try
 
         Dim cmd As SqlClient.SqlCommand
@@ -1514,24 +1514,24 @@ Module AppState
                 ' ChangeTimeFlush = True.
                 If MainForm.InDDGroups("UseDDDefaultTimeToFlush", 1) Then
                     'Usar deafult
-                    AppSettings.Default.ChangeTimeFlush = True
+                    My.Settings.ChangeTimeFlush = True
 
                 Else
                     cmd = New SqlClient.SqlCommand(lsAlert, pubCn)
                     rst = cmd.ExecuteReader
-                    AppSettings.Default.ChangeTimeFlush = False
+                    My.Settings.ChangeTimeFlush = False
                     If rst.HasRows Then
                         rst.Read()
                         ' Values from 0 to 1440 are returned and saved. Anything outside that
                         ' range keeps the stored value and sets ChangeTimeFlush.
                         If (CInt(rst(0)) <= 1440 And CInt(rst(0)) >= 0) Then
                             ReturnData = CInt(rst(0))
-                            AppSettings.Default.TimeFlush = CInt(rst(0))
+                            My.Settings.TimeFlush = CInt(rst(0))
                         Else
-                            AppSettings.Default.ChangeTimeFlush = True
+                            My.Settings.ChangeTimeFlush = True
                         End If
                     Else
-                        AppSettings.Default.ChangeTimeFlush = True
+                        My.Settings.ChangeTimeFlush = True
                     End If
                     rst.Close()
                 End If
@@ -1539,10 +1539,10 @@ Module AppState
 
 
                 pubCn.Close()
-                AppSettings.Default.Save()
+                My.Settings.Save()
             Catch ex As Exception
                 ' A query error clears ChangeTimeFlush.
-                AppSettings.Default.ChangeTimeFlush = False
+                My.Settings.ChangeTimeFlush = False
             End Try
 
         End If
@@ -1555,17 +1555,17 @@ Module AppState
     ''' value read from the database.
     ''' </summary>
     Public Function GetUpdateTime() As Integer
-        AppSettings.Default.Reload()
+        My.Settings.Reload()
 
 
         Dim pubCn As SqlClient.SqlConnection
-        Dim ReturnData As Integer = AppSettings.Default.UpdateTime
+        Dim ReturnData As Integer = My.Settings.UpdateTime
         pubCn = New SqlClient.SqlConnection
         Dim DirConn As DDLaminaria.Personality
         Dim lsAlert, lsDatabase, lsPass As String
-        Dim lsSQLServer As String = AppSettings.Default.SQLServer.Trim
-        lsDatabase = AppSettings.Default.DataBase.Trim
-        Dim lsDataTemp As String = "Data Provider=SQLOLEDB.1;"
+        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
+        lsDatabase = My.Settings.DataBase.Trim
+        Dim lsDataTemp As String = "Data Source=" & lsSQLServer
         DirConn = New DDLaminaria.Personality(EncryptedPassword)
         lsPass = DirConn.GetTalbeNexPassword
 
@@ -1575,8 +1575,8 @@ Module AppState
             pubCn.Open()
 
         Catch ex As Exception
-            AppSettings.Default.ChangeUpdateTime = True
-            ReturnData = AppSettings.Default.UpdateTime
+            My.Settings.ChangeUpdateTime = True
+            ReturnData = My.Settings.UpdateTime
         End Try
 
         Dim cmd As SqlClient.SqlCommand
@@ -1587,7 +1587,7 @@ Module AppState
             Try
                 If MainForm.InDDGroups("UseDDDefaultUpdateTime", 1) Then
                     'Usar deafult
-                    AppSettings.Default.ChangeUpdateTime = True
+                    My.Settings.ChangeUpdateTime = True
 
                 Else
                     cmd = New SqlClient.SqlCommand(lsAlert, pubCn)
@@ -1595,17 +1595,17 @@ Module AppState
                     If rst.HasRows Then
                         rst.Read()
                         ReturnData = CInt(rst(0))
-                        AppSettings.Default.UpdateTime = CInt(rst(0))
+                        My.Settings.UpdateTime = CInt(rst(0))
                         If MainForm.InDDGroups("UseDDDefaultUpdateTime", 1) Then
                             'Usar deafult
-                            AppSettings.Default.ChangeUpdateTime = True
+                            My.Settings.ChangeUpdateTime = True
 
                         Else
-                            AppSettings.Default.ChangeUpdateTime = False
+                            My.Settings.ChangeUpdateTime = False
                         End If
 
                     Else
-                        AppSettings.Default.ChangeUpdateTime = True
+                        My.Settings.ChangeUpdateTime = True
                     End If
                     rst.Close()
                 End If
@@ -1613,13 +1613,13 @@ Module AppState
 
                 pubCn.Close()
             Catch ex As Exception
-                AppSettings.Default.ChangeUpdateTime = False
+                My.Settings.ChangeUpdateTime = False
             End Try
 
 
         End If
         ' Settings are saved even when the database could not be opened.
-        AppSettings.Default.Save()
+        My.Settings.Save()
         Return ReturnData
 
     End Function
@@ -1670,6 +1670,12 @@ Module AppState
         End Try
 
     End Sub
+    ''' <summary>
+    ''' The monitor StartInactiveMonitor started; Nothing before it or after StopInactiveMonitor.
+    ''' </summary>
+    Public Function GetInactiveMonitor() As clsCloseInactiveProcs.clsInactiveProcessMonitor
+        Return oMonitor
+    End Function
     ''' <summary>
     ''' Handles binds this to the WithEvents field, so whichever monitor is currently assigned to
     ''' oMonitor raises it.

@@ -14,4 +14,10 @@ Partial Class PluginMenuControl
     End Sub
 #End Region
 
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container()
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+    End Sub
+
 End Class

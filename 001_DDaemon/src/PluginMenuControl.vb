@@ -19,7 +19,7 @@ Public NotInheritable Class PluginMenuControl
 
 #Region "MehtodsAgent"
     Public Function IsCurrUserOSAuth() As Boolean Implements ITalbeNexAgent.IsCurrUserOSAuth
-        Return AppSettings.DBConnect.TrastedConnection
+        Return My.Settings.TrastedConnection
     End Function
 
     Public Function GetCurrUserID() As Integer Implements ITalbeNexAgent.GetCurrUserID
@@ -28,8 +28,8 @@ Public NotInheritable Class PluginMenuControl
 
     Public Function CreateQuery() As IB_Alt_Query Implements ITalbeNexAgent.CreateQuery
         Dim q As IB_Alt_Query
-        Dim SQLServer = AppSettings.DBConnect.SQLServer.Trim()
-        Dim DataBase = AppSettings.DBConnect.DataBase.Trim()
+        Dim SQLServer = My.Settings.SQLServer.Trim()
+        Dim DataBase = My.Settings.DataBase.Trim()
         Dim DDPluginAgentUSer As String = "PLUGIN_AGENT_LOGIN"
 
         Dim pers As New DDLaminaria.Personality(AppState.EncryptedPassword)
@@ -66,8 +66,8 @@ Public NotInheritable Class PluginMenuControl
             ButtonImages.Add(ToolBarPic48)
         End If
 
-        If (AppState.MainForm.Controls.Find("TB", False) IsNot Nothing) AndAlso (AppState.MainForm.Controls.Find("TB", False).Length > 0) Then
-            Dim TB As ToolStrip = AppState.MainForm.Controls.Find("TB", False)(0)
+        If (AppState.MainForm.Controls.Find("MainToolStrip", False) IsNot Nothing) AndAlso (AppState.MainForm.Controls.Find("MainToolStrip", False).Length > 0) Then
+            Dim TB As ToolStrip = AppState.MainForm.Controls.Find("MainToolStrip", False)(0)
 
             Dim TSS As ToolStripSeparator
             Dim TSS2 As ToolStripSeparator
@@ -127,8 +127,8 @@ Public NotInheritable Class PluginMenuControl
             ButtonImages.Remove(el)
         Next
 
-        If (AppState.MainForm.Controls.Find("TB", False) IsNot Nothing) AndAlso (AppState.MainForm.Controls.Find("TB", False).Length > 0) Then
-            Dim TB As ToolStrip = AppState.MainForm.Controls.Find("TB", False)(0)
+        If (AppState.MainForm.Controls.Find("MainToolStrip", False) IsNot Nothing) AndAlso (AppState.MainForm.Controls.Find("MainToolStrip", False).Length > 0) Then
+            Dim TB As ToolStrip = AppState.MainForm.Controls.Find("MainToolStrip", False)(0)
             Dim tbList As ToolStripItem() = TB.Items.Find(Name, True)
             Dim tssList As ToolStripItem()
             If (tbList.Length > 0) Then

@@ -14,9 +14,9 @@ Public Class frmBlock
 
     Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
         If Me.PasswordBox.Text = AppState.EntryKey Then
-            AppState.MainForm.tsbBlock.Enabled = True
-            AppState.MainForm.tsbLogoff.Enabled = True
-            AppState.MainForm._mmsg.Text = ("Eingeloggt als: " & AppState.AppTitle).PadRight(60).Trim()
+            AppState.MainForm.HideButton.Enabled = True
+            AppState.MainForm.LoginButton.Enabled = True
+            AppState.MainForm.TrayIcon.Text = ("Eingeloggt als: " & AppState.AppTitle).PadRight(60).Trim()
 
             AppState.IsStarted = False
             Me.Close()

@@ -11,6 +11,13 @@ Public Class frmListShedule
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' The reminder grid, which AppState and frmShedule fill with AddItem rows.
+    ''' </summary>
+    Public Function GetGridEX() As Janus.Windows.GridEX.GridEX
+        Return GridEXList
+    End Function
+
     Private Sub GridEXList_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles GridEXList.KeyDown
         ' Rows other than records have no job cells, and with no current row there is nothing to
         ' read, so both cases are skipped.

@@ -11,20 +11,20 @@ Public Class frmLogin
 
         ' Setting Checked raises CheckedChanged, which saves the config and, when checked, clears
         ' the user name; the name is filled in below afterwards.
-        If gConfig.TrastedConnection Then
+        If My.Settings.TrastedConnection Then
             CheckBox1.Checked = True
         Else
             CheckBox1.Checked = False
         End If
 
-        If gConfig.LastUser = String.Empty Then
+        If My.Settings.LastUser = String.Empty Then
             UsernameTextBox.Text = System.Environment.UserName
         Else
-            UsernameTextBox.Text = gConfig.LastUser
+            UsernameTextBox.Text = My.Settings.LastUser
         End If
 
-        txtServer.Text = gConfig.SQLServer
-        txtDataBase.Text = gConfig.DataBase
+        txtServer.Text = My.Settings.SQLServer
+        txtDataBase.Text = My.Settings.DataBase
         lbVersion.Text = ChrW(Keys.Tab) & My.Application.Info.Version.ToString
 
         LoadCount = IIf(LoadCount = 0, My.Computer.Clock.TickCount + 1, LoadCount)
@@ -61,14 +61,14 @@ Public Class frmLogin
 
 
         LoginForm = Me
-        gConfig.SQLServer = txtServer.Text
-        gConfig.DataBase = txtDataBase.Text
+        My.Settings.SQLServer = txtServer.Text
+        My.Settings.DataBase = txtDataBase.Text
         UserName = UsernameTextBox.Text
         EntryKey = PasswordTextBox.Text
 
         LastFlushAt = IIf(LastFlushAt = CDate(Nothing), Now.AddSeconds(1), LastFlushAt)
 
-        If gConfig.TrastedConnection Then
+        If My.Settings.TrastedConnection Then
             LoadEntryParams(Trusted)
         Else
             LoadEntryParams(Trusted)
@@ -88,22 +88,22 @@ Public Class frmLogin
 
             ' With ShowServer set, server "srv" and database "db", this gives "TalbeNex [srv/db["
             ' followed by AppTitle.
-            Dim myName As String = "TalbeNex " & IIf(gConfig.ShowServer, "[" & Trim(gConfig.SQLServer) & "/" & Trim(gConfig.DataBase) & "[", "No Connect") & AppTitle
+            Dim myName As String = "TalbeNex " & IIf(My.Settings.ShowServer, "[" & Trim(My.Settings.SQLServer) & "/" & Trim(My.Settings.DataBase) & "[", "No Connect") & AppTitle
 
             MainForm.Text = myName
 
             MainForm.TrayIcon.Text = ("Пользователь: " & AppTitle).PadRight(60).Trim
             IsBusy = True
 
-            gConfig.LastUser = UsernameTextBox.Text
+            My.Settings.LastUser = UsernameTextBox.Text
             UserName = UsernameTextBox.Text
             EntryKey = PasswordTextBox.Text
             ReservedValueA = UsernameTextBox.Text
             ReservedValueB = PasswordTextBox.Text
             LoginForm = Me
 
-            MainForm.TemporaryLockMenuItem.Visible = Not (gConfig.TrastedConnection)
-            MainForm.HideButton.Visible = Not (gConfig.TrastedConnection)
+            MainForm.TemporaryLockMenuItem.Visible = Not (My.Settings.TrastedConnection)
+            MainForm.HideButton.Visible = Not (My.Settings.TrastedConnection)
 
             MainForm.ContextMenu.Enabled = True
 
@@ -248,7 +248,7 @@ Public Class frmLogin
 
         If IsBusy Then
             MainForm.TrayIcon.ContextMenuStrip = MainForm.ContextMenu
-            MainForm.TopMost = gConfig.OnTop
+            MainForm.TopMost = My.Settings.OnTop
             LoginForm = Nothing
         End If
 
@@ -265,14 +265,14 @@ Public Class frmLogin
 
             PasswordTextBox.Text = String.Empty
             PasswordTextBox.Enabled = False
-            gConfig.TrastedConnection = True
+            My.Settings.TrastedConnection = True
         Else
             UsernameTextBox.Enabled = True
             PasswordTextBox.Enabled = True
-            gConfig.TrastedConnection = False
+            My.Settings.TrastedConnection = False
         End If
         ' The choice is saved immediately, before any sign-in attempt.
-        gConfig.Save()
+        My.Settings.Save()
     End Sub
 
     Private Sub timeShow_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timeShow.Tick

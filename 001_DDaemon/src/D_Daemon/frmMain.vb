@@ -653,8 +653,8 @@ Public Class frmMain
                 ' dialog below appears only if that did not set IsBusy.
                 If AppState.UserName <> "" And AppState.EntryKey <> "" Then
                     AppState.LoginForm = New frmLogin()
-                    AppState.LoginForm.TextBoxUser.Text = AppState.UserName
-                    AppState.LoginForm.TextBoxPass.Text = AppState.EntryKey
+                    AppState.LoginForm.UsernameTextBox.Text = AppState.UserName
+                    AppState.LoginForm.PasswordTextBox.Text = AppState.EntryKey
                     AppState.LoginForm.AutorityProcess()
                     AppState.LoginForm.Close()
                     AppState.LoginForm = Nothing
@@ -1272,7 +1272,7 @@ Public Class frmMain
         End If
 
         AppState.LoginForm = New frmLogin
-        AppState.LoginForm.TextBoxPass.Text = String.Empty
+        AppState.LoginForm.PasswordTextBox.Text = String.Empty
         AppState.LoginForm.ShowDialog()
 
         Dim cr As New Cryptofit(My.Settings.SQLServer.Trim(), AppState.EncryptedPassword, My.Settings.DataBase.Trim(), My.Application.Info.Version.ToString)
@@ -2052,7 +2052,7 @@ Public Class frmMain
                         DDGroupsFilled = True
                         ddGroups(ddGroups.Length - 1).Group_id = CLng(myReader(0))
                         ddGroups(ddGroups.Length - 1).GroupCode = CStr(myReader(1))
-                        ddGroups(ddGroups.Length - 1).GroupName = CStr(myReader(2))
+                        ddGroups(ddGroups.Length - 1).GroupName = CStr(myReader(1))
                     End While
                 End If
                 myReader.Close()

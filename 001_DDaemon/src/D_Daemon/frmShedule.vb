@@ -10,7 +10,7 @@ Public Class frmShedule
         Me.PeriodComboBox.SelectedIndex = 2
         Me.DatePicker.Enabled = False
         ' The setting is a percentage, so 80 gives 0.8.
-        Me.Opacity = (DDSetting.opacity) / 100.0R
+        Me.Opacity = (My.Settings.opacity) / 100.0R
         ' Must stay within Minimum 1 and Maximum 999, or NumericUpDown throws.
         Me.AmountNumericUpDown.Value = 10
 
@@ -42,8 +42,8 @@ Public Class frmShedule
         Me.Close()
     End Sub
     Private Sub btnDirectum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DirectumButton.Click
-        My.Forms.frmProgressBar.Show()
-        Dim WP As New BrivaVio.WorkPoint(DDSetting.SQLServer.Trim, DDSetting.DataBase.Trim, DDSetting.TrastedConnection, UserName)
+        My.Forms.frmWait.Show()
+        Dim WP As New BrivaVio.WorkPoint(My.Settings.SQLServer.Trim, My.Settings.DataBase.Trim, My.Settings.TrastedConnection, UserName)
         If Not WP.OpenMainWindow(EntryKey) Then
             Me.Activate()
             MessageBox.Show(WP.LastError)
@@ -62,11 +62,11 @@ Public Class frmShedule
 
     End Sub
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenButton.Click
-        My.Forms.frmProgressBar.Show()
-        My.Forms.frmProgressBar.Refresh()
-        Dim WP As New BrivaVio.WorkPoint(DDSetting.SQLServer.Trim, DDSetting.DataBase.Trim, DDSetting.TrastedConnection, UserName)
-        ' Only this exact type text opens the job form; any other value opens the task form.
-        If TypeJob = "Новые задания" Then
+        My.Forms.frmWait.Show()
+        My.Forms.frmWait.Refresh()
+        Dim WP As New BrivaVio.WorkPoint(My.Settings.SQLServer.Trim, My.Settings.DataBase.Trim, My.Settings.TrastedConnection, UserName)
+        ' A job reminder (source type J) opens the job form; any other value opens the task form.
+        If TypeJob = "J" Then
             ' Convert.ToInt32 throws OverflowException when JobID is outside the Int32 range.
             If Not WP.OpenJobForm(System.Convert.ToInt32(Me.JobID), EntryKey) Then
                 Me.Activate()
@@ -130,7 +130,7 @@ Public Class frmShedule
     End Sub
     Private Sub CleanNotifications()
         ' With the Shedule setting off, the reminder list is not refreshed at all.
-        If DDSetting.Shedule Then
+        If My.Settings.Shedule Then
             ' Versions are reloaded from CurrentEntryParams before building the ServicePoint.
             ClientVersion = CurrentEntryParams.ClientVersion
             ServerVersion = CurrentEntryParams.ServerVersion
@@ -156,12 +156,11 @@ Public Class frmShedule
                 For i As Integer = 1 To dt.Rows.Count
                     Dim RIDS As Janus.Windows.GridEX.GridEXRow = NewList.GetGridEX.AddItem
                     RIDS.BeginEdit()
-                    RIDS.Cells("JobID").Value = dt.Rows(i - 1).Item("Data")
-                    RIDS.Cells("Name").Value = dt.Rows(i - 1).Item("Shedule")
-                    RIDS.Cells("Company").Value = dt.Rows(i - 1).Item("Compay")
-                    RIDS.Cells("Time").Value = dt.Rows(i - 1).Item("Time")
-                    RIDS.Cells("ID").Value = dt.Rows(i - 1).Item("Data")
-                    RIDS.Cells("TypeJob").Value = dt.Rows(i - 1).Item("Type")
+                    RIDS.Cells("agendaLancement").Value = dt.Rows(i - 1).Item("SourceId")
+                    RIDS.Cells("uniqueName").Value = dt.Rows(i - 1).Item("WrkSubject")
+                    RIDS.Cells("dtExecute").Value = dt.Rows(i - 1).Item("SuspendTime")
+                    RIDS.Cells("lngInterval").Value = dt.Rows(i - 1).Item("XRecID")
+                    RIDS.Cells("strAgendaStatus").Value = dt.Rows(i - 1).Item("SourceType")
                     RIDS.EndEdit()
                 Next
                 ' Stored before Show so later refreshes find and reuse this instance.
@@ -174,12 +173,11 @@ Public Class frmShedule
                 For i As Integer = 1 To dt.Rows.Count
                     Dim RIDS As Janus.Windows.GridEX.GridEXRow = ListSheduleForm.GetGridEX.AddItem
                     RIDS.BeginEdit()
-                    RIDS.Cells("JobID").Value = dt.Rows(i - 1).Item("Data")
-                    RIDS.Cells("Name").Value = dt.Rows(i - 1).Item("Shedule")
-                    RIDS.Cells("Company").Value = dt.Rows(i - 1).Item("Compay")
-                    RIDS.Cells("Time").Value = dt.Rows(i - 1).Item("Time")
-                    RIDS.Cells("ID").Value = dt.Rows(i - 1).Item("Data")
-                    RIDS.Cells("TypeJob").Value = dt.Rows(i - 1).Item("Type")
+                    RIDS.Cells("agendaLancement").Value = dt.Rows(i - 1).Item("SourceId")
+                    RIDS.Cells("uniqueName").Value = dt.Rows(i - 1).Item("WrkSubject")
+                    RIDS.Cells("dtExecute").Value = dt.Rows(i - 1).Item("SuspendTime")
+                    RIDS.Cells("lngInterval").Value = dt.Rows(i - 1).Item("XRecID")
+                    RIDS.Cells("strAgendaStatus").Value = dt.Rows(i - 1).Item("SourceType")
                     RIDS.EndEdit()
                 Next
             End If
