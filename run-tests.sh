@@ -18,7 +18,9 @@ for i in $(seq 1 100); do grep -q "listening" out/sqlserver.log && break; sleep 
 DLLS=(002_BrivaVio/tests/bin/Debug/net48/BrivaVio.Tests.dll 001_DDaemon/tests/bin/Debug/net48/D_Daemon.Tests.dll)
 rm -f out/results.xml
 if [ -z "${DISPLAY:-}" ]; then RUN=(xvfb-run -a); else RUN=(); fi
-"${RUN[@]}" mono "$RUNNER" "${DLLS[@]}" -xml out/results.xml -noshadow -parallel none
+# The tests keep their settings and saved files in a home of their own.
+rm -rf out/home; mkdir -p out/home
+env -u XDG_CONFIG_HOME -u XDG_DATA_HOME HOME="$PWD/out/home" "${RUN[@]}" mono "$RUNNER" "${DLLS[@]}" -xml out/results.xml -noshadow -parallel none
 rc=$?
 passed=0; failed=0
 for a in $(grep -o '<assembly [^>]*>' out/results.xml | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*'); do passed=$((passed + a)); done

@@ -526,15 +526,15 @@ Module AppState
         End Try
         ' Size and position are saved only when the window is not minimized, so minimized bounds
         ' are never stored as the window layout.
-        If (My.Forms.frmMain.WindowState <> FormWindowState.Minimized) Then
+        If (inParent.WindowState <> FormWindowState.Minimized) Then
 
-            My.Settings.WindowWith = My.Forms.frmMain.Width
-            My.Settings.WindowHeight = My.Forms.frmMain.Height
-            My.Settings.WindowTop = My.Forms.frmMain.Top
-            My.Settings.WindowLeft = My.Forms.frmMain.Left
+            My.Settings.WindowWith = inParent.Width
+            My.Settings.WindowHeight = inParent.Height
+            My.Settings.WindowTop = inParent.Top
+            My.Settings.WindowLeft = inParent.Left
         End If
 
-        If (My.Forms.frmMain.Visible) Then
+        If (inParent.Visible) Then
             My.Settings.IsHidden = False
         Else
             My.Settings.IsHidden = True

@@ -100,7 +100,6 @@ Partial Class frmLogin
         '
         'OK
         '
-        Me.OK.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.OK.Location = New System.Drawing.Point(172, 156)
         Me.OK.Name = "OK"
         Me.OK.Size = New System.Drawing.Size(94, 23)

@@ -115,6 +115,7 @@ Public Class frmLogin
             ' userLogon is raised only around this Close so the debug-mode guard in FormClosing
             ' lets a successful sign-in through; any other close stays blocked in debug mode.
             userLogon = True
+            DialogResult = Windows.Forms.DialogResult.Yes
             Close()
             userLogon = False
 
@@ -240,8 +241,8 @@ Public Class frmLogin
             e.Cancel = False
         End If
 
-        ' OK carries DialogResult.Yes, so clicking it also starts a close; that close is cancelled
-        ' unless sign-in succeeded, which keeps the dialog open after a failed attempt.
+        ' A successful sign-in sets DialogResult.Yes before it closes the dialog; a close with Yes
+        ' is cancelled unless sign-in succeeded, which keeps the dialog open after a failed attempt.
         If Me.DialogResult = Windows.Forms.DialogResult.Yes AndAlso (Not IsBusy Or Not IsConfigLoaded) Then
             e.Cancel = True
         End If
