@@ -7,24 +7,45 @@ Imports DDLaminaria
 Public Class LicenceAndPluginTests
 
     ''' <summary>
-    ''' frmMain_Load answers a refused licence with a MsgBox and Application.Exit, which would end
-    ''' the test run, so this takes the same decision with the same calls and asserts it refuses.
+    ''' The start signs in through frmLogin, then checks the licence: with an answer that is not the
+    ''' demo edition, the version check refuses with a system-error message and ends the program.
     ''' </summary>
     <Fact>
     Public Sub StartRefusesALicenceThatIsNotTheDemo()
+        Dim captions As New List(Of String)
+        Dim driver As New Timer With {.Interval = 200}
+        AddHandler driver.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                        captions.Add(box.Text)
+                                        box.Close()
+                                    Next
+                                    Dim login As frmLogin = Application.OpenForms.OfType(Of frmLogin)().FirstOrDefault()
+                                    If login IsNot Nothing AndAlso login.Enabled Then
+                                        login.UsernameTextBox.Text = "demo"
+                                        login.PasswordTextBox.Text = "demo"
+                                        login.OK.PerformClick()
+                                    End If
+                                End Sub
+        Dim main As New frmMain
+        Dim keepTrusted As Boolean = My.Settings.TrastedConnection
         Cryptofit.DemoEdition = False
         Try
-            Dim version As String = GetType(frmMain).Assembly.GetName().Version.ToString()
-            Dim cr As New Cryptofit(My.Settings.SQLServer.Trim(), AppState.EncryptedPassword, My.Settings.DataBase.Trim(), version)
-            Assert.False(cr.IsDemo())
-            Dim ps As New Personality(My.Settings.DataBase.Trim)
-            Assert.True(Not cr.VersionAuditor(version) Or cr.sVersionValid <> ps.GenereateLongWord)
-            For n As Integer = 1 To 5
-                Dim keyValid As Boolean = CBool(cr.GetType().GetMethod("cML" & n).Invoke(cr, New Object() {}))
-                Assert.True(Not keyValid Or cr.sKeyValid <> ps.GenereateLongWord)
-            Next
+            My.Settings.TrastedConnection = False
+            driver.Start()
+            main.Show()
+            ' The licensed branch clears the demo label; its first refusal ends the run (Application.Exit).
+            Assert.Equal(String.Empty, main.DemoStatusLabel.Text)
+            Assert.Equal("Системная ошибка", captions.First())
         Finally
             Cryptofit.DemoEdition = True
+            driver.Dispose()
+            AppState.StopInactiveMonitor()
+            For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                form.Dispose()
+            Next
+            Application.DoEvents()
+            My.Settings.TrastedConnection = keepTrusted
+            AppState.IsBusy = False
         End Try
     End Sub
 
