@@ -106,7 +106,7 @@ Public NotInheritable Class JobsTableAdapter
         Me._commandCollection(0).CommandText = "SELECT Jobs.XRecID, ISNULL(Jobs.JobType, '') AS JubType, ISNULL(Jobs.Importance, '') AS ImportanceType, " & _
             "Jobs.StartDate, Jobs.FinalDate, Jobs.Subject, ISNULL(Jobs.Readed, 0) AS Readed, ISNULL(Jobs.Final, 0) AS Final, " & _
             "ISNULL(Jobs.IsDied, 0) AS IsDied, ISNULL(Jobs.MainStatus, 0) AS MainStatus, Authors.FullName AS AuthorName, " & _
-            "Executors.FullName AS ExecutorName, Tasks.Subject AS TMName, Tasks.XRecID AS TMId, ISNULL(Jobs.State, '') AS StateName, " & _
+            "Executors.FullName AS ExecutorName, Tasks.Subject AS TMName, Tasks.XRecID AS TMId, CASE WHEN Jobs.State = 'D' THEN N'согласовано' WHEN ISNULL(Jobs.Readed, 0) <> 0 THEN N'прочитано' ELSE N'отправлена' END AS StateName, " & _
             "ISNULL(Jobs.Readed, 0) AS ReadCount, Jobs.XRecID AS ShID " & _
             "FROM SBTaskJob AS Jobs " & _
             "INNER JOIN SBTask AS Tasks ON Tasks.XRecID = Jobs.TaskID " & _
