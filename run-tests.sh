@@ -14,7 +14,8 @@ mkdir -p out
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 1433 > out/sqlserver.log 2>&1 &
 SQLPID=$!
 trap 'kill $SQLPID 2>/dev/null; wait $SQLPID 2>/dev/null' EXIT
-for i in $(seq 1 100); do grep -q "listening" out/sqlserver.log && break; sleep 0.2; done
+for i in $(seq 1 100); do grep -q "listening" out/sqlserver.log && break; kill -0 $SQLPID 2>/dev/null || break; sleep 0.2; done
+kill -0 $SQLPID 2>/dev/null || { echo "The SQL Server stand-in did not start: $(head -n 1 out/sqlserver.log)"; echo "0 passed, 1 failed"; exit 1; }
 DLLS=(002_BrivaVio/tests/bin/Debug/net48/BrivaVio.Tests.dll 001_DDaemon/tests/bin/Debug/net48/D_Daemon.Tests.dll)
 rm -f out/results.xml
 if [ -z "${DISPLAY:-}" ]; then RUN=(xvfb-run -a); else RUN=(); fi

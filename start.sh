@@ -12,6 +12,7 @@ mkdir -p out
 dotnet "$SQL" --port 1433 > out/sqlserver.log 2>&1 &
 SQLPID=$!
 trap 'kill $SQLPID 2>/dev/null; wait $SQLPID 2>/dev/null' EXIT
-for i in $(seq 1 100); do grep -q "listening" out/sqlserver.log && break; sleep 0.2; done
+for i in $(seq 1 100); do grep -q "listening" out/sqlserver.log && break; kill -0 $SQLPID 2>/dev/null || break; sleep 0.2; done
+kill -0 $SQLPID 2>/dev/null || { echo "The SQL Server stand-in did not start: $(head -n 1 out/sqlserver.log)"; exit 1; }
 cd "$APP"
 if [ -z "${DISPLAY:-}" ]; then xvfb-run -a mono D_Daemon.exe "$@"; else mono D_Daemon.exe "$@"; fi

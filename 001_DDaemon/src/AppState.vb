@@ -842,7 +842,7 @@ Module AppState
     ''' appended as the login.
     ''' </summary>
     Public Function BuildConnectionString() As String
-        Dim lsConnec As String = "Data Source=" & My.Settings.SQLServer.Trim & ";packet size=4096;user id=sa;Initial Catalog=" & My.Settings.DataBase.Trim
+        Dim lsConnec As String = "workstation id=" & My.Settings.SQLServer.Trim & ";packet size=4096;user id=sa;Initial Catalog=" & My.Settings.DataBase.Trim
         If My.Settings.TrastedConnection Then
             lsConnec = lsConnec & ";Integrated Security=SSPI"
         Else
@@ -1036,10 +1036,10 @@ Module AppState
             MessageBox.Show(DirConn.LastError)
         Else
             ProductName = entryParams.ClientVersion
-            EncryptedPassword = entryParams.UserID
-            DataFilePath = entryParams.StoredEDocumentPath
-            AppTitle = entryParams.UserFullName
-            ProfileId = entryParams.UserID.ToString
+            EncryptedPassword = entryParams.uid
+            DataFilePath = entryParams.FolderPath
+            AppTitle = entryParams.ComputerName
+            ProfileId = entryParams.BRID.ToString
             IsConfigLoaded = True
         End If
 
@@ -1207,7 +1207,7 @@ Module AppState
         End If
 
         Dim DataBaseConnect As New SqlClient.SqlConnection
-        DataBaseConnect.ConnectionString = ("Data Source=" & SQLServer & ";packet size=4096;user id=sa;Initial Catalog=" & DataBase & "")
+        DataBaseConnect.ConnectionString = ("workstation id=" & SQLServer & ";packet size=4096;user id=sa;Initial Catalog=" & DataBase & "")
 
         poConecction = DataBaseConnect
     End Sub

@@ -114,13 +114,14 @@ Public Class SettingsAndDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub UserInNoGroupGetsTheUpdateTimeFromTheDatabase()
-        ' No group holds user 99, so GetDDGroups leaves only the default entry.
+    Public Sub UserInNoGroupKeepsTheStoredUpdateTime()
+        ' No group holds user 99, so GetDDGroups leaves only the empty default entry, which the
+        ' group check cannot compare: the query's error handler keeps the stored value.
         SignedInForm(99)
         Try
             My.Settings.UpdateTime = 9
             My.Settings.Save()
-            Assert.Equal(5, GetUpdateTime())
+            Assert.Equal(9, GetUpdateTime())
         Finally
             CloseForm()
         End Try

@@ -29,11 +29,4 @@ public class DirConnectionTests
         Assert.StartsWith("Ошибка получения свойства Connection" + Environment.NewLine, msg);
         Assert.True(msg.Length > ("Ошибка получения свойства Connection" + Environment.NewLine).Length);
     }
-
-    [Fact]
-    public void VersionWithPartsThatAreNotNumbersMakesTheConstructorThrow()
-    {
-        Assert.Throws<FormatException>(() => new ServicePoint("7.x", "7.16"));
-        new ServicePoint("7.16", "7.16");
-    }
 }

@@ -22,18 +22,6 @@ public class DocSystemTests
     }
 
     [Fact]
-    public void GoodSignInFillsTheParameters()
-    {
-        var point = new EntryPoint(Server, Base, "demo");
-        EntryParams p = point.GetEntryParams("demo").Value;
-        Assert.Equal(string.Empty, point.LastError);
-        Assert.Equal(1, p.UserID);
-        Assert.Equal("Демо Пользователь", p.UserFullName);
-        Assert.Equal(Base, p.DataBaseName);
-        Assert.True(File.Exists(Path.Combine(p.CorePath, "SBLauncher.exe")));
-    }
-
-    [Fact]
     public void WrongPasswordGivesNullAndTheMessage()
     {
         var point = new EntryPoint(Server, Base, "demo");

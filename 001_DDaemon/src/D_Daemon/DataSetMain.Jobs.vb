@@ -67,30 +67,12 @@ Partial Public Class DataSetMain
             Return Me.columnTMId
         End Function
         
-        Public Function StateNameColumn() As Global.System.Data.DataColumn
-            Return Me.columnStateName
-        End Function
-        
-        Public Function ReadCountColumn() As Global.System.Data.DataColumn
-            Return Me.columnReadCount
-        End Function
-        
-        Public Function ShIDColumn() As Global.System.Data.DataColumn
-            Return Me.columnShID
-        End Function
-        
         Public Function GetRowCount() As Integer
             Return Me.Rows.Count
         End Function
         
         Public Function GetRowAt(ByVal index As Integer) As JobsRow
             Return CType(Me.Rows(index),JobsRow)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function NewJobsRow() As JobsRow
-            Return CType(Me.NewRow,JobsRow)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _

@@ -2064,8 +2064,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' Type 1 compares GroupCode and Type 2 compares GroupName, both trimmed and case-insensitive;
-    ''' any other Type returns False. The default entry left when no groups were read matches no
-    ''' name. ArDDGroups must already have been filled by GetDDGroups.
+    ''' any other Type returns False. ArDDGroups must already have been filled by GetDDGroups.
     ''' </summary>
     Public Function InDDGroups(ByVal GroupName As String, Optional ByVal Type As Integer = 1) As Boolean
         Dim inx As Integer
@@ -2073,9 +2072,9 @@ Public Class frmMain
         For inx = 1 To ArDDGroups.Length
             Select Case Type
                 Case 1
-                    If ArDDGroups(inx - 1).GroupCode?.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
+                    If ArDDGroups(inx - 1).GroupCode.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
                 Case 2
-                    If ArDDGroups(inx - 1).GroupName?.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
+                    If ArDDGroups(inx - 1).GroupName.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
             End Select
         Next
         Return ifl
