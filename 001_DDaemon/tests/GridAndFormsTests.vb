@@ -1,8 +1,9 @@
 Imports Janus.Windows.GridEX
 
 ''' <summary>
-''' The job grid's group state and layout, the lock dialog and the reminder form, each through
-''' the program's own code on a frmMain that is not shown (showing it would start the sign-in).
+''' The job grid, the reminders, the lock, settings, help and about dialogs, and the tray menu,
+''' each through the program's own code; the main form is not shown (showing it starts the
+''' sign-in) except where the tray menu needs it.
 ''' </summary>
 Public Class GridAndFormsTests
 
@@ -16,20 +17,8 @@ Public Class GridAndFormsTests
         Return rows.First(Function(r) CStr(r.GroupValue) = value)
     End Function
 
-    ''' <summary>Closes each message box the code under test opens and keeps its caption.</summary>
-    Private Shared Function CloseMessages(ByVal captions As List(Of String)) As Timer
-        Dim closer As New Timer With {.Interval = 200}
-        AddHandler closer.Tick, Sub()
-                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                        captions.Add(box.Text)
-                                        box.Close()
-                                    Next
-                                End Sub
-        closer.Start()
-        Return closer
-    End Function
-
-    Private Shared Function Reminder302(ByVal sql As String, ByVal time As Object) As Object
+    ''' <summary>Runs one query on the database, with the time as @Time where one is given.</summary>
+    Private Shared Function Scalar(ByVal sql As String, ByVal time As Object) As Object
         Dim con As New SqlClient.SqlConnection
         AppState.ApplyConnectionString(con)
         Using con
@@ -108,7 +97,7 @@ Public Class GridAndFormsTests
             block.Show()
 
             block.PasswordBox.Text = "wrong"
-            Using CloseMessages(captions)
+            Using AnswerDialogs(captions)
                 block.OkButton.PerformClick()
             End Using
             Assert.Equal({"D-Daemon"}, captions)
@@ -136,7 +125,7 @@ Public Class GridAndFormsTests
         Dim keepVersions() As String = {AppState.ServerVersion, AppState.ClientVersion}
         Dim form As New frmShedule
         Dim captions As New List(Of String)
-        Dim keepDue As Object = Reminder302("SELECT SuspendTime FROM SBNotification WHERE XRecID = 302", Nothing)
+        Dim keepDue As Object = Scalar("SELECT SuspendTime FROM SBNotification WHERE XRecID = 302", Nothing)
         Try
             ' The list refresh afterwards is another job; version 7.16 writes SBNotification.
             My.Settings.Shedule = False
@@ -147,22 +136,243 @@ Public Class GridAndFormsTests
             form.AmountNumericUpDown.Value = 3
             form.PeriodComboBox.SelectedIndex = 1
             Dim before As Date = Now
-            Using CloseMessages(captions)
+            Using AnswerDialogs(captions)
                 form.SheduleButton.PerformClick()
             End Using
             Dim after As Date = Now
 
             Assert.Empty(captions)
             Assert.True(form.IsDisposed)
-            Dim due As Date = CDate(Reminder302("SELECT SuspendTime FROM SBNotification WHERE XRecID = 302", Nothing))
+            Dim due As Date = CDate(Scalar("SELECT SuspendTime FROM SBNotification WHERE XRecID = 302", Nothing))
             Assert.InRange(due, before.AddHours(3).AddSeconds(-1), after.AddHours(3).AddSeconds(1))
         Finally
             ' Demo's reminder is due again for the other tests.
-            Reminder302("UPDATE SBNotification SET SuspendTime = @Time WHERE XRecID = 302", keepDue)
+            Scalar("UPDATE SBNotification SET SuspendTime = @Time WHERE XRecID = 302", keepDue)
             My.Settings.Shedule = keepShedule
             AppState.ServerVersion = keepVersions(0)
             AppState.ClientVersion = keepVersions(1)
             form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RefreshOpensAWindowPerReminderOrTheListFromSeven()
+        Dim main As frmMain = NewMain()
+        Try
+            SignIn("demo")
+            AppState.RefreshJobs(main, False)
+            Dim windows As List(Of frmShedule) = Application.OpenForms.OfType(Of frmShedule)().OrderBy(Function(f) f.ShID).ToList()
+            Assert.Equal({301L, 302L, 303L}, windows.Select(Function(f) f.ShID))
+            Assert.Equal("Предоставить данные для отчёта", windows(1).NameTextBox.Text)
+            Assert.Equal("202", windows(1).IdTextBox.Text)
+            Assert.Equal(CDate(Scalar("SELECT SuspendTime FROM SBNotification WHERE XRecID = 302", Nothing)), CDate(windows(1).TimeTextBox.Text))
+            Assert.Equal("T", windows(2).TypeJob)
+            CloseWindows()
+
+            SignIn("petrov")
+            AppState.RefreshJobs(main, False)
+            Assert.Empty(Application.OpenForms.OfType(Of frmShedule)())
+            Dim listed = AppState.ListSheduleForm.GetGridEX.GetRows().Select(Function(r) CInt(r.Cells("lngInterval").Value))
+            Assert.Equal(Enumerable.Range(311, 8), listed.OrderBy(Function(id) id))
+        Finally
+            CloseWindows()
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReminderOpensItsJobOrTaskAndDeleteRemovesIt()
+        Dim main As frmMain = NewMain()
+        Dim captions As New List(Of String)
+        Dim keepDue As Object = Scalar("SELECT SuspendTime FROM SBNotification WHERE XRecID = 303", Nothing)
+        Try
+            SignIn("demo")
+            AppState.RefreshJobs(main, False)
+            Dim windows As Dictionary(Of Long, frmShedule) = Application.OpenForms.OfType(Of frmShedule)().ToDictionary(Function(f) f.ShID)
+            Using AnswerDialogs(captions)
+                windows(301).OpenButton.PerformClick()
+                windows(303).OpenButton.PerformClick()
+                Assert.Contains("Работа 201", OpenTitles())
+                Assert.Contains("Задача 103", OpenTitles())
+
+                windows(303).DeleteButton.PerformClick()
+            End Using
+            Assert.Empty(captions)
+            Assert.True(windows(303).IsDisposed)
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SBNotification WHERE XRecID = 303", Nothing)))
+            ' The list that follows holds the reminders still due.
+            Dim listed = AppState.ListSheduleForm.GetGridEX.GetRows().Select(Function(r) CInt(r.Cells("lngInterval").Value))
+            Assert.Equal({301, 302}, listed.OrderBy(Function(id) id))
+        Finally
+            If CInt(Scalar("SELECT COUNT(*) FROM SBNotification WHERE XRecID = 303", Nothing)) = 0 Then
+                Scalar("INSERT INTO SBNotification (XRecID, SourceID, SourceType, UserID, SuspendTime) VALUES (303, 103, 'T', 1, @Time)", keepDue)
+            End If
+            CloseWindows()
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpeningAnUnreadJobMarksItReadOnce()
+        Dim main As frmMain = NewMain()
+        Dim keepShedule As Boolean = My.Settings.Shedule
+        Dim captions As New List(Of String)
+        Try
+            ' The refresh after opening would show the reminders too.
+            My.Settings.Shedule = False
+            SignIn("demo")
+            main.JobsAdapter.FillJobs(main.MainDataSet.Jobs, "1", 0, 0, 0)
+            Dim grid As GridEX = main.JobsGrid
+            Assert.True(grid.Find(grid.RootTable.Columns("XRecID"), ConditionOperator.Equal, 202, -1, 1))
+            Assert.Equal(0, CInt(grid.CurrentRow.Cells("ReadCount").Value))
+            Using AnswerDialogs(captions)
+                ' The grid raises RowDoubleClick for its current row.
+                Dim doubleClick As [Delegate] = CType(GetType(GridEX).GetField("RowDoubleClickEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(grid), [Delegate])
+                doubleClick.DynamicInvoke(grid, New RowActionEventArgs(grid.CurrentRow))
+                Assert.Equal(1, CInt(grid.CurrentRow.Cells("Readed").Value))
+                Assert.Equal(1, CInt(grid.CurrentRow.Cells("ReadCount").Value))
+
+                ' Enter on the same row opens the job again and leaves the count alone.
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Enter)})
+            End Using
+            Assert.Equal(1, CInt(grid.CurrentRow.Cells("ReadCount").Value))
+            Assert.Equal(2, OpenTitles().Where(Function(t) t = "Работа 202").Count())
+            Assert.Empty(captions)
+        Finally
+            My.Settings.Shedule = keepShedule
+            CloseWindows()
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SettingsOkAppliesToTheWindowAndCancelWritesNothing()
+        Dim main As frmMain = NewMain()
+        Dim keep() As Object = {My.Settings.OnTop, My.Settings.opacity, My.Settings.UpdateTime, My.Settings.ChangeUpdateTime}
+        Dim captions As New List(Of String)
+        Dim button As String = "OK"
+        Try
+            ' The database leaves the update interval to the user.
+            My.Settings.ChangeUpdateTime = True
+            My.Settings.OnTop = False
+            My.Settings.opacity = 100
+            Dim answer As Action(Of Form) = Sub(form)
+                                                Dim setUp As frmSetUp = TryCast(form, frmSetUp)
+                                                If setUp Is Nothing Then Exit Sub
+                                                setUp.OnTopCheckBox.Checked = Not setUp.OnTopCheckBox.Checked
+                                                setUp.OpacityNumeric.Value = setUp.OpacityNumeric.Value - 30
+                                                setUp.UpdateTimeNumeric.Value = 7
+                                                If button = "OK" Then setUp.OkButton.PerformClick() Else setUp.CancelButton.PerformClick()
+                                            End Sub
+            Using AnswerDialogs(captions, answer)
+                main.SetUpButton.PerformClick()
+                Assert.True(My.Settings.OnTop)
+                Assert.Equal(70, My.Settings.opacity)
+                Assert.Equal(7, My.Settings.UpdateTime)
+                Assert.True(main.TopMost)
+                Assert.Equal(0.7, main.Opacity, 2)
+                Assert.Equal(7 * 60 * 1000, main.UpdateTimer.Interval)
+
+                button = "Cancel"
+                main.SetUpButton.PerformClick()
+            End Using
+            Assert.True(My.Settings.OnTop)
+            Assert.Equal(70, My.Settings.opacity)
+            Assert.Empty(captions)
+        Finally
+            My.Settings.OnTop = CBool(keep(0))
+            My.Settings.opacity = CInt(keep(1))
+            My.Settings.UpdateTime = CInt(keep(2))
+            My.Settings.ChangeUpdateTime = CBool(keep(3))
+            My.Settings.Save()
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HelpStartsTheHelpProgramOrSaysItIsMissing()
+        Dim before As List(Of Integer) = Process.GetProcesses().Select(Function(p) p.Id).ToList()
+        AppState.OpenHelpFile()
+        Dim started As Process = Nothing
+        For i As Integer = 1 To 50
+            started = Process.GetProcesses().FirstOrDefault(Function(p) Not before.Contains(p.Id) AndAlso CommandLine(p).Contains("FlujoCaja.exe"))
+            If started IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.NotNull(started)
+        started.Kill()
+
+        Dim program As String = Path.Combine(My.Application.Info.DirectoryPath, "FlujoCaja.exe")
+        Dim captions As New List(Of String)
+        File.Move(program, program & ".off")
+        Try
+            Using AnswerDialogs(captions)
+                AppState.OpenHelpFile()
+            End Using
+            Assert.Equal({"No se puede ejecutar el módulo"}, captions)
+        Finally
+            File.Move(program & ".off", program)
+        End Try
+    End Sub
+
+    ''' <summary>Under Mono a program runs as a mono process whose command line names it.</summary>
+    Private Shared Function CommandLine(ByVal process As Process) As String
+        Try
+            Return File.ReadAllText("/proc/" & process.Id & "/cmdline")
+        Catch ex As IOException
+            Return String.Empty
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub AboutBoxShowsTheProgramsNameAndVersion()
+        Dim main As frmMain = NewMain()
+        Dim shown As New List(Of String)
+        Dim captions As New List(Of String)
+        Try
+            Using AnswerDialogs(captions, Sub(form)
+                                             Dim about As frmAbout = TryCast(form, frmAbout)
+                                             If about Is Nothing Then Exit Sub
+                                             shown.AddRange({about.TitleLabel.Text, about.VersionLabel.Text})
+                                             about.OkButton.PerformClick()
+                                         End Sub)
+                main.AboutButton.PerformClick()
+            End Using
+            Dim program As Reflection.Assembly = GetType(frmMain).Assembly
+            Assert.Equal({"D_Daemon", "Версия " & program.GetName().Version.ToString()}, shown)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TasksItemTogglesAndDocksTheWindowAndExitCanBeDeclined()
+        Dim main As New frmMain
+        Dim keep() As Boolean = {My.Settings.TrastedConnection, My.Settings.AlwaisDock}
+        Dim captions As New List(Of String)
+        Try
+            My.Settings.TrastedConnection = False
+            My.Settings.AlwaisDock = True
+            Using AnswerDialogs(captions, SignInAs("demo"))
+                main.Show()
+                If main.Visible Then main.TasksMenuItem.PerformClick()
+                Assert.False(main.Visible)
+                main.TasksMenuItem.PerformClick()
+                Assert.True(main.Visible)
+                Assert.Equal(Screen.PrimaryScreen.WorkingArea.Width - main.Width, main.Left)
+                Assert.Equal(Screen.PrimaryScreen.WorkingArea.Height - main.Height, main.Top)
+
+                main.ExitMenuItem.PerformClick()
+            End Using
+            Assert.Equal("Закрыть", captions.Last())
+            Assert.False(main.IsDisposed)
+            Assert.Same(main.ContextMenu, main.TrayIcon.ContextMenuStrip)
+        Finally
+            AppState.StopInactiveMonitor()
+            CloseWindows()
+            My.Settings.TrastedConnection = keep(0)
+            My.Settings.AlwaisDock = keep(1)
+            AppState.IsBusy = False
         End Try
     End Sub
 

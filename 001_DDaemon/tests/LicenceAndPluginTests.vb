@@ -13,37 +13,21 @@ Public Class LicenceAndPluginTests
     <Fact>
     Public Sub StartRefusesALicenceThatIsNotTheDemo()
         Dim captions As New List(Of String)
-        Dim driver As New Timer With {.Interval = 200}
-        AddHandler driver.Tick, Sub()
-                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                        captions.Add(box.Text)
-                                        box.Close()
-                                    Next
-                                    Dim login As frmLogin = Application.OpenForms.OfType(Of frmLogin)().FirstOrDefault()
-                                    If login IsNot Nothing AndAlso login.Enabled Then
-                                        login.UsernameTextBox.Text = "demo"
-                                        login.PasswordTextBox.Text = "demo"
-                                        login.OK.PerformClick()
-                                    End If
-                                End Sub
         Dim main As New frmMain
         Dim keepTrusted As Boolean = My.Settings.TrastedConnection
         Cryptofit.DemoEdition = False
         Try
             My.Settings.TrastedConnection = False
-            driver.Start()
-            main.Show()
+            Using AnswerDialogs(captions, SignInAs("demo"))
+                main.Show()
+            End Using
             ' The licensed branch clears the demo label; its first refusal ends the run (Application.Exit).
             Assert.Equal(String.Empty, main.DemoStatusLabel.Text)
             Assert.Equal("Системная ошибка", captions.First())
         Finally
             Cryptofit.DemoEdition = True
-            driver.Dispose()
             AppState.StopInactiveMonitor()
-            For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                form.Dispose()
-            Next
-            Application.DoEvents()
+            CloseWindows()
             My.Settings.TrastedConnection = keepTrusted
             AppState.IsBusy = False
         End Try
@@ -120,6 +104,24 @@ Public Class LicenceAndPluginTests
             ' On exit the plug-in is disposed and takes its menu item away.
             main.pelvedorIPlagin(0).Dispose()
             Assert.False(main.ContextMenu.Items.ContainsKey("ExamplePluginMenuItem"))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PluginCallsAnswerFromTheDatabaseAndTheDocumentSystem()
+        Dim main As New frmMain
+        Try
+            SignIn("demo")
+            Assert.True(main.Test4Job(201))
+            Assert.False(main.Test4Job(206))
+            Assert.False(main.Test4Job(999))
+            Assert.Equal("Сидоров Сидор (автор) → Демо Пользователь (согласование) → Петров Пётр (согласование)", main.GetXMLTree(201))
+            Dim xmlError As String = Nothing
+            Assert.Equal(String.Empty, main.GetXMLTree(999, xmlError))
+            Assert.Contains("999", xmlError)
+            Assert.Equal(1L, main.GetUserID())
         Finally
             main.Dispose()
         End Try

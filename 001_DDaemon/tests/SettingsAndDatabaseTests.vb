@@ -171,4 +171,32 @@ Public Class SettingsAndDatabaseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SwitchingUserSignsInTheOtherUser()
+        Dim main As New frmMain
+        AppState.MainForm = main
+        Dim keepTrusted As Boolean = My.Settings.TrastedConnection
+        Dim keepShedule As Boolean = My.Settings.Shedule
+        Dim captions As New List(Of String)
+        Try
+            My.Settings.TrastedConnection = False
+            ' The sign-in's refresh would show petrov's reminders too.
+            My.Settings.Shedule = False
+            SignIn("demo")
+            AppState.IsBusy = True
+            Using AnswerDialogs(captions, SignInAs("petrov"))
+                main.LoginButton.PerformClick()
+            End Using
+            Assert.Equal("petrov", AppState.UserName)
+            Assert.Equal(2, AppState.ProfileId)
+            Assert.Equal("Петров Пётр", AppState.AppTitle)
+        Finally
+            My.Settings.TrastedConnection = keepTrusted
+            My.Settings.Shedule = keepShedule
+            AppState.IsBusy = False
+            CloseWindows()
+            main.Dispose()
+        End Try
+    End Sub
+
 End Class
