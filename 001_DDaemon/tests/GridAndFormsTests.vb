@@ -155,6 +155,11 @@ Public Class GridAndFormsTests
         End Try
     End Sub
 
+    ''' <summary>The ids of the reminders in the reminder list, in order.</summary>
+    Private Shared Function ListedReminders() As IEnumerable(Of Integer)
+        Return AppState.ListSheduleForm.GetGridEX.GetRows().Select(Function(r) CInt(r.Cells("lngInterval").Value)).OrderBy(Function(id) id)
+    End Function
+
     <Fact>
     Public Sub RefreshOpensAWindowPerReminderOrTheListFromSeven()
         Dim main As frmMain = NewMain()
@@ -172,8 +177,7 @@ Public Class GridAndFormsTests
             SignIn("petrov")
             AppState.RefreshJobs(main, False)
             Assert.Empty(Application.OpenForms.OfType(Of frmShedule)())
-            Dim listed = AppState.ListSheduleForm.GetGridEX.GetRows().Select(Function(r) CInt(r.Cells("lngInterval").Value))
-            Assert.Equal(Enumerable.Range(311, 8), listed.OrderBy(Function(id) id))
+            Assert.Equal(Enumerable.Range(311, 8), ListedReminders())
         Finally
             CloseWindows()
             main.Dispose()
@@ -201,8 +205,7 @@ Public Class GridAndFormsTests
             Assert.True(windows(303).IsDisposed)
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM SBNotification WHERE XRecID = 303", Nothing)))
             ' The list that follows holds the reminders still due.
-            Dim listed = AppState.ListSheduleForm.GetGridEX.GetRows().Select(Function(r) CInt(r.Cells("lngInterval").Value))
-            Assert.Equal({301, 302}, listed.OrderBy(Function(id) id))
+            Assert.Equal({301, 302}, ListedReminders())
         Finally
             If CInt(Scalar("SELECT COUNT(*) FROM SBNotification WHERE XRecID = 303", Nothing)) = 0 Then
                 Scalar("INSERT INTO SBNotification (XRecID, SourceID, SourceType, UserID, SuspendTime) VALUES (303, 103, 'T', 1, @Time)", keepDue)
