@@ -65,6 +65,16 @@ Friend Module Dialogs
         AppState.SheduleForm = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Disposes a main form with its tray icon: under Mono a NotifyIcon does not join the form's
+    ''' components, so the form's Dispose leaves it to the finalizer, where a tray balloon still
+    ''' open fails once the display is gone.
+    ''' </summary>
+    Friend Sub DisposeMain(ByVal main As frmMain)
+        main.TrayIcon.Dispose()
+        main.Dispose()
+    End Sub
+
     ''' <summary>The titles of the open windows.</summary>
     Friend Function OpenTitles() As List(Of String)
         Return Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Text).ToList()

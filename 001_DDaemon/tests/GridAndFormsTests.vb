@@ -53,7 +53,7 @@ Public Class GridAndFormsTests
             Assert.False(Header(report.GetChildRows(), "Задание").Expanded)
             Assert.True(Header(Header(rows, "Юридическая экспертиза договора №17").GetChildRows(), "Задание").Expanded)
         Finally
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -78,7 +78,7 @@ Public Class GridAndFormsTests
             Assert.True(main.GroupButton.Checked)
         Finally
             File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "TalbeNex.xml"))
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -115,7 +115,7 @@ Public Class GridAndFormsTests
             AppState.EntryKey = Nothing
             AppState.AppTitle = Nothing
             If block IsNot Nothing Then block.Dispose()
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -180,7 +180,7 @@ Public Class GridAndFormsTests
             Assert.Equal(Enumerable.Range(311, 8), ListedReminders())
         Finally
             CloseWindows()
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -211,7 +211,7 @@ Public Class GridAndFormsTests
                 Scalar("INSERT INTO SBNotification (XRecID, SourceID, SourceType, UserID, SuspendTime) VALUES (303, 103, 'T', 1, @Time)", keepDue)
             End If
             CloseWindows()
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -244,7 +244,7 @@ Public Class GridAndFormsTests
         Finally
             My.Settings.Shedule = keepShedule
             CloseWindows()
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -288,7 +288,7 @@ Public Class GridAndFormsTests
             My.Settings.UpdateTime = CInt(keep(2))
             My.Settings.ChangeUpdateTime = CBool(keep(3))
             My.Settings.Save()
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -344,7 +344,7 @@ Public Class GridAndFormsTests
             Dim program As Reflection.Assembly = GetType(frmMain).Assembly
             Assert.Equal({"D_Daemon", "Версия " & program.GetName().Version.ToString()}, shown)
         Finally
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -373,6 +373,7 @@ Public Class GridAndFormsTests
         Finally
             AppState.StopInactiveMonitor()
             CloseWindows()
+            DisposeMain(main)
             My.Settings.TrastedConnection = keep(0)
             My.Settings.AlwaisDock = keep(1)
             AppState.IsBusy = False

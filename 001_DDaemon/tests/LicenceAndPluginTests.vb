@@ -28,6 +28,7 @@ Public Class LicenceAndPluginTests
             Cryptofit.DemoEdition = True
             AppState.StopInactiveMonitor()
             CloseWindows()
+            DisposeMain(main)
             My.Settings.TrastedConnection = keepTrusted
             AppState.IsBusy = False
         End Try
@@ -79,7 +80,7 @@ Public Class LicenceAndPluginTests
             AppState.DataFilePath = keepPath
             If Not idle.HasExited Then idle.Kill()
             Directory.Delete(folder, True)
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -105,7 +106,7 @@ Public Class LicenceAndPluginTests
             main.pelvedorIPlagin(0).Dispose()
             Assert.False(main.ContextMenu.Items.ContainsKey("ExamplePluginMenuItem"))
         Finally
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
@@ -123,7 +124,7 @@ Public Class LicenceAndPluginTests
             Assert.Contains("999", xmlError)
             Assert.Equal(1L, main.GetUserID())
         Finally
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 

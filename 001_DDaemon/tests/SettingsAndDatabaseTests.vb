@@ -23,7 +23,7 @@ Public Class SettingsAndDatabaseTests
     End Function
 
     Private Shared Sub CloseForm()
-        AppState.MainForm.Dispose()
+        DisposeMain(AppState.MainForm)
         AppState.MainForm = Nothing
     End Sub
 
@@ -195,7 +195,7 @@ Public Class SettingsAndDatabaseTests
             My.Settings.Shedule = keepShedule
             AppState.IsBusy = False
             CloseWindows()
-            main.Dispose()
+            DisposeMain(main)
         End Try
     End Sub
 
