@@ -143,12 +143,8 @@ Public Class SettingsAndDatabaseTests
 
     <Fact>
     Public Sub GoodSignInSetsTheUserValues()
-        AppState.UserName = "demo"
-        AppState.EntryKey = "demo"
         AppState.ProfileId = 0
-        Dim failed As Boolean = True
-        LoadEntryParams(failed)
-        Assert.False(failed)
+        SignIn("demo")
         Assert.Equal(1, AppState.ProfileId)
         Assert.Equal("Демо Пользователь", AppState.AppTitle)
         Assert.Equal("demo", Path.GetFileName(AppState.DataFilePath))
