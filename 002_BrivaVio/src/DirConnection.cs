@@ -289,29 +289,41 @@ namespace BrivaVio
             // assembly. Otherwise the method returns after the local Close alone.
             if (System.IO.File.Exists(pthDll1) && System.IO.File.Exists(pth))
             {
-                // The wrapper is loaded into a separate AppDomain so that its assemblies are
-                // unloaded together with the domain below.
-                CurrentDomain = AppDomain.CreateDomain("ThisAppDomain");
-                o = CurrentDomain.CreateInstanceFromAndUnwrap(pth,
-                    "ElriNex.SrvMngWrapper",
-                    false,
-                    BindingFlags.Instance | BindingFlags.Public | BindingFlags.CreateInstance,
-                    null,
-                    null,
-                    null,
-                    null,
-                    null);
+                // A failure here is added to the message, and the domain is still unloaded below.
+                try
+                {
+                    // The wrapper is loaded into a separate AppDomain so that its assemblies are
+                    // unloaded together with the domain below.
+                    ItemName = "ElriNex.SrvMngWrapper";
+                    ItemType = ItemTypes.IsObject;
+                    CurrentDomain = AppDomain.CreateDomain("ThisAppDomain");
+                    o = CurrentDomain.CreateInstanceFromAndUnwrap(pth,
+                        "ElriNex.SrvMngWrapper",
+                        false,
+                        BindingFlags.Instance | BindingFlags.Public | BindingFlags.CreateInstance,
+                        null,
+                        null,
+                        null,
+                        null,
+                        null);
 
-                args[0] = DirectumApp;
+                    args[0] = DirectumApp;
 
-                // The five values captured before Close are passed as the arguments of
-                // CloseConnection.
-                o.GetType().InvokeMember(
-                    "CloseConnection",
-                    BindingFlags.InvokeMethod,
-                    null,
-                    o,
-                    PrevData);
+                    // The five values captured before Close are passed as the arguments of
+                    // CloseConnection.
+                    ItemName = "CloseConnection";
+                    ItemType = ItemTypes.IsMethod;
+                    o.GetType().InvokeMember(
+                        "CloseConnection",
+                        BindingFlags.InvokeMethod,
+                        null,
+                        o,
+                        PrevData);
+                }
+                catch (Exception exc)
+                {
+                    msg = GenerateErrorMsg(ItemName, ItemType, exc, msg);
+                }
             }
 
             // The domain is unloaded only if it was created.

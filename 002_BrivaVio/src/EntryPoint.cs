@@ -162,11 +162,11 @@ namespace BrivaVio
 
             if (_LastError == string.Empty)
             {
+                msg = string.Empty;
                 ItemName = "Connection.SystemInfo.DatabaseName";
                 try
                 {
-                    // msg can still hold the ServerName message from the block above, and the
-                    // fallback runs whenever msg is non-empty.
+                    // The fallback runs only when this read fails.
                     entryParams.DataBaseName = object_sys_info.GetType().InvokeMember("DatabaseName", BindingFlags.GetProperty, null, object_sys_info, null).ToString();
                 }
                 catch (Exception exc)
@@ -271,18 +271,15 @@ namespace BrivaVio
                     msg = GenerateErrorMsg(ItemName, ItemTypes.IsProperty, exc);
                 }
 
-                if (msg == string.Empty)
+                msg = string.Empty;
+                ItemName = "Connection.SystemInfo.ClientVersion";
+                try
                 {
-                    msg = string.Empty;
-                    ItemName = "Connection.SystemInfo.ClientVersion";
-                    try
-                    {
-                        entryParams.ClientVersion = object_sys_info.GetType().InvokeMember("ClientVersion", BindingFlags.GetProperty, null, object_sys_info, null).ToString();
-                    }
-                    catch (Exception exc)
-                    {
-                        msg = GenerateErrorMsg(ItemName, ItemTypes.IsProperty, exc);
-                    }
+                    entryParams.ClientVersion = object_sys_info.GetType().InvokeMember("ClientVersion", BindingFlags.GetProperty, null, object_sys_info, null).ToString();
+                }
+                catch (Exception exc)
+                {
+                    msg = GenerateErrorMsg(ItemName, ItemTypes.IsProperty, exc);
                 }
             }
 

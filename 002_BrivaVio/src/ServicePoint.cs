@@ -49,7 +49,7 @@ namespace BrivaVio
             _ServerVersion = ServerVersion;
             _NumServerVersion = GetNumberVersion(ServerVersion);
             _ClientVersion = ClientVersion;
-            _NumClientVersion = GetNumberVersion(ServerVersion);
+            _NumClientVersion = GetNumberVersion(ClientVersion);
         }
 
         public DataTable GetShowedNotification(SqlConnection Connection, int UserID)

@@ -181,7 +181,6 @@ namespace BrivaVio
                 args[0] = ObjectId;
                 ItemName = FactoryName + ".GetObjectByID";
                 ItemType = ItemTypes.IsMethod;
-                ItemName = string.Empty;
                 object object_item = object_factory.GetType().InvokeMember("GetObjectByID", BindingFlags.InvokeMethod, null, object_factory, args);
 
                 // открытие формы объекта.
@@ -418,7 +417,6 @@ namespace BrivaVio
                 args_FactMet[0] = ObjectId;
                 ItemName = FactoryName + ".GetObjectByID";
                 ItemType = ItemTypes.IsMethod;
-                ItemName = string.Empty;
                 object object_item = object_factory.GetType().InvokeMember("GetObjectByID", BindingFlags.InvokeMethod, null, object_factory, args_FactMet);
 
                 // хардкод, т.к. объект не стал наследовать SBTreeCommon

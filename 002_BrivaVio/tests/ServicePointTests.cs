@@ -24,12 +24,13 @@ public class ServicePointTests
         }
     }
 
+    // The client's version chooses the table, whatever the server's.
     [Theory]
-    [InlineData("7.16", new[] { 301, 302, 303 })]
-    [InlineData("7.10", new[] { 401, 402, 403 })]
-    public void DueRemindersComeFromTheTableOfTheVersion(string version, int[] expected)
+    [InlineData("7.10", "7.16", new[] { 301, 302, 303 })]
+    [InlineData("7.16", "7.10", new[] { 401, 402, 403 })]
+    public void DueRemindersComeFromTheTableOfTheClientVersion(string server, string client, int[] expected)
     {
-        Assert.Equal(expected, DueIds(new ServicePoint(version, version), 1));
+        Assert.Equal(expected, DueIds(new ServicePoint(server, client), 1));
     }
 
     // The rows of the table whose key column holds one of the ids.
