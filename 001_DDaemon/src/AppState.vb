@@ -913,14 +913,13 @@ Module AppState
             Exit Sub
         End Try
 
-        ' An exception from Init leaves brid at 0, which the check below treats like the success
-        ' codes.
         Try
             With objOLE
                 brid = .Init(dataSource)
             End With
         Catch ex As Exception
-
+            inError = True
+            Exit Sub
         End Try
         Select Case brid
             Case 0
@@ -1091,7 +1090,8 @@ Module AppState
                 brid = .Init(dataSource)
             End With
         Catch ex As Exception
-
+            MsgBox("Unable to initialize the OLE server: " & ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
         Select Case brid
             Case 0
@@ -1543,6 +1543,7 @@ Module AppState
             Catch ex As Exception
                 ' A query error clears ChangeTimeFlush.
                 My.Settings.ChangeTimeFlush = False
+                pubCn.Close()
             End Try
 
         End If
@@ -1551,8 +1552,8 @@ Module AppState
 
     End Function
     ''' <summary>
-    ''' Works like GetTimeFlush, but for UpdateTime. Unlike UpdateMaster, no range is applied to the
-    ''' value read from the database.
+    ''' Works like GetTimeFlush, but for UpdateTime, with UpdateMaster's range of 1 to 60 minutes
+    ''' for the value read from the database.
     ''' </summary>
     Public Function GetUpdateTime() As Integer
         My.Settings.Reload()
@@ -1594,14 +1595,20 @@ Module AppState
                     rst = cmd.ExecuteReader
                     If rst.HasRows Then
                         rst.Read()
-                        ReturnData = CInt(rst(0))
-                        My.Settings.UpdateTime = CInt(rst(0))
-                        If MainForm.InDDGroups("UseDDDefaultUpdateTime", 1) Then
-                            'Usar deafult
-                            My.Settings.ChangeUpdateTime = True
+                        ' As in UpdateMaster, only 1 to 60 minutes are taken; anything else keeps
+                        ' the stored value and sets ChangeUpdateTime.
+                        If CInt(rst(0)) > 0 And CInt(rst(0)) <= 60 Then
+                            ReturnData = CInt(rst(0))
+                            My.Settings.UpdateTime = CInt(rst(0))
+                            If MainForm.InDDGroups("UseDDDefaultUpdateTime", 1) Then
+                                'Usar deafult
+                                My.Settings.ChangeUpdateTime = True
 
+                            Else
+                                My.Settings.ChangeUpdateTime = False
+                            End If
                         Else
-                            My.Settings.ChangeUpdateTime = False
+                            My.Settings.ChangeUpdateTime = True
                         End If
 
                     Else
@@ -1614,6 +1621,7 @@ Module AppState
                 pubCn.Close()
             Catch ex As Exception
                 My.Settings.ChangeUpdateTime = False
+                pubCn.Close()
             End Try
 
 
@@ -1704,6 +1712,7 @@ Module AppState
         MainForm.ContextMenu.Enabled = False
         dialana = Frm.ShowDialog(MainForm)
         MainForm.ContextMenu.Enabled = True
+        Frm.Dispose()
 
     End Sub
 

@@ -138,11 +138,11 @@ Public NotInheritable Class PluginMenuControl
 
             If (ToolButtonItems.Count = 0) Then
                 tssList = TB.Items.Find("TSSpluginsAgent", True)
-                If (tbList.Length > 0) Then
+                If (tssList.Length > 0) Then
                     TB.Items.RemoveByKey("TSSpluginsAgent")
                 End If
                 tssList = TB.Items.Find("TSSpluginsAgent2", True)
-                If (tbList.Length > 0) Then
+                If (tssList.Length > 0) Then
                     TB.Items.RemoveByKey("TSSpluginsAgent2")
                 End If
             End If

@@ -215,6 +215,10 @@ Public Class GridAndFormsTests
         End Try
     End Sub
 
+    Private Shared Sub PressEnter(ByVal grid As GridEX)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
     <Fact>
     Public Sub OpeningAnUnreadJobMarksItReadOnce()
         Dim main As frmMain = NewMain()
@@ -224,8 +228,10 @@ Public Class GridAndFormsTests
             ' The refresh after opening would show the reminders too.
             My.Settings.Shedule = False
             SignIn("demo")
-            main.JobsAdapter.FillJobs(main.MainDataSet.Jobs, "1", 0, 0, 0)
             Dim grid As GridEX = main.JobsGrid
+            ' Enter on the empty grid does nothing.
+            PressEnter(grid)
+            main.JobsAdapter.FillJobs(main.MainDataSet.Jobs, "1", 0, 0, 0)
             Assert.True(grid.Find(grid.RootTable.Columns("XRecID"), ConditionOperator.Equal, 202, -1, 1))
             Assert.Equal(0, CInt(grid.CurrentRow.Cells("ReadCount").Value))
             Using AnswerDialogs(captions)
@@ -236,7 +242,7 @@ Public Class GridAndFormsTests
                 Assert.Equal(1, CInt(grid.CurrentRow.Cells("ReadCount").Value))
 
                 ' Enter on the same row opens the job again and leaves the count alone.
-                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Enter)})
+                PressEnter(grid)
             End Using
             Assert.Equal(1, CInt(grid.CurrentRow.Cells("ReadCount").Value))
             Assert.Equal(2, OpenTitles().Where(Function(t) t = "Работа 202").Count())

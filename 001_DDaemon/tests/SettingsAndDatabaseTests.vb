@@ -114,14 +114,15 @@ Public Class SettingsAndDatabaseTests
     End Sub
 
     <Fact>
-    Public Sub UserInNoGroupKeepsTheStoredUpdateTime()
-        ' No group holds user 99, so GetDDGroups leaves only the empty default entry, which the
-        ' group check cannot compare: the query's error handler keeps the stored value.
+    Public Sub UserInNoGroupGetsTheDatabasesUpdateTime()
+        ' No group holds user 99, so GetDDGroups leaves only the empty default entry, which is in
+        ' no group either.
         SignedInForm(99)
         Try
             My.Settings.UpdateTime = 9
             My.Settings.Save()
-            Assert.Equal(9, GetUpdateTime())
+            Assert.Equal(5, GetUpdateTime())
+            Assert.False(My.Settings.ChangeUpdateTime)
         Finally
             CloseForm()
         End Try

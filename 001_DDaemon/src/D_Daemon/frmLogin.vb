@@ -141,7 +141,7 @@ Public Class frmLogin
     End Sub
 
     Private Sub UserPasswordTextBox_TextChanged(ByVal e As String)
-        Dim strZapTab As String = "[\x20-\x2F]|[\x3A-\x40]|[\x58-\x60]|[\x7B-\x7F]"
+        Dim strZapTab As String = "[\x20-\x2F]|[\x3A-\x40]|[\x5B-\x60]|[\x7B-\x7F]"
 
         Dim r3 As New System.Text.RegularExpressions.Regex(strZapTab) 'Проверка ввода запрещенных символов
 

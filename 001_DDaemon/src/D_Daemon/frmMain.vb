@@ -430,6 +430,10 @@ Public Class frmMain
                 End Try
                 lPlugins.Clear()
                 pelvedorIPlagin.Clear()
+                If Not (AppState.MonitorCallbackHandle = Nothing) AndAlso AppState.MonitorCallbackHandle.IsAllocated Then
+                    AppState.MonitorCallbackHandle.Free()
+                End If
+                AppState.StopInactiveMonitor()
                 My.Settings.Save()
                 Me.TrayIcon.Visible = False
                 AppState.SaveGridLayout()
@@ -696,6 +700,7 @@ Public Class frmMain
         If Not AppState.TestConnection() Then
             MsgBox("Ошибка защиты программы.", MsgBoxStyle.Critical, "Системная ошибка")
             Application.Exit()
+            Exit Sub
         End If
 
         ' Here the running version is passed to Cryptofit, and a licensed build also passes
@@ -1852,8 +1857,8 @@ Public Class frmMain
             Dim ii As Integer
             Dim varcontrol As Integer
             Dim varbool As Boolean = True
-            ' Enter acts only on a record row; group headers are ignored.
-            If Me.JobsGrid.CurrentRow.RowType <> RowType.Record Then Exit Sub
+            ' Enter acts only on a record row; group headers and an empty grid are ignored.
+            If Me.JobsGrid.CurrentRow Is Nothing OrElse Me.JobsGrid.CurrentRow.RowType <> RowType.Record Then Exit Sub
             Dim cr As New Cryptofit(My.Settings.SQLServer.Trim(), AppState.EncryptedPassword, My.Settings.DataBase.Trim(), String.Empty)
             Dim isRead As Integer
             If Not cr.IsDemo() Then
@@ -2058,6 +2063,7 @@ Public Class frmMain
                 myReader.Close()
                 myConnection.Close()
             Catch ex As Exception
+                myConnection.Close()
             End Try
         End If
     End Sub
@@ -2072,9 +2078,9 @@ Public Class frmMain
         For inx = 1 To ArDDGroups.Length
             Select Case Type
                 Case 1
-                    If ArDDGroups(inx - 1).GroupCode.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
+                    If ArDDGroups(inx - 1).GroupCode?.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
                 Case 2
-                    If ArDDGroups(inx - 1).GroupName.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
+                    If ArDDGroups(inx - 1).GroupName?.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
             End Select
         Next
         Return ifl
@@ -2140,6 +2146,7 @@ Public Class frmMain
                 myReader.Close()
                 myConnection.Close()
             Catch ex As Exception
+                myConnection.Close()
                 Return False
             End Try
         End If
