@@ -278,8 +278,6 @@ namespace BrivaVio
             AppDomain CurrentDomain = null;
             object o = null;
 
-            object[] args = new object[1];
-
             string strLoc = Assembly.GetExecutingAssembly().Location;
             string pth = System.IO.Path.GetDirectoryName(strLoc);
 
@@ -306,8 +304,6 @@ namespace BrivaVio
                         null,
                         null,
                         null);
-
-                    args[0] = DirectumApp;
 
                     // The five values captured before Close are passed as the arguments of
                     // CloseConnection.
@@ -356,7 +352,6 @@ namespace BrivaVio
 
             // CreateObject throws when no class has this ProgID, and that failure is reported
             // under the ProgID name.
-            string ItemName = string.Empty;
             try
             {
                 DirectumApp = Microsoft.VisualBasic.Interaction.CreateObject("SBRte.Application");
@@ -468,7 +463,6 @@ namespace BrivaVio
             DirObject = null;
             DirLogon = null;
 
-            string ItemName = string.Empty;
             if (_LastError == string.Empty)
             {
                 try

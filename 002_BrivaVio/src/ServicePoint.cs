@@ -174,7 +174,7 @@ WHERE        (Tasks.EncodeType = 'Н')
             try
             {                
                 SqlCommand Comm = new SqlCommand(SQL, Connection);
-                Comm.Parameters.AddWithValue("@ParamUserID", DbType.Int32).Value = Convert.ToInt32(UserID);
+                Comm.Parameters.AddWithValue("@ParamUserID", DbType.Int32).Value = UserID;
                 SqlDataAdapter adap = new SqlDataAdapter(Comm);                
                 adap.Fill(Result);
 
@@ -194,7 +194,7 @@ WHERE        (Tasks.EncodeType = 'Н')
         /// NotifID is the XRecID returned by GetShowedNotification. It is looked up in the table
         /// that matches the same version rule, so both calls must see the same client version.
         /// </summary>
-        public bool UpdateNotificationtDate(SqlConnection Connection, int NotifID, DateTime SetDate)
+        public bool UpdateNotificationDate(SqlConnection Connection, int NotifID, DateTime SetDate)
         {
             bool Result = true;
 
@@ -211,7 +211,7 @@ WHERE        (Tasks.EncodeType = 'Н')
             try
             {
                 SqlCommand Comm = new SqlCommand(SQL, Connection);
-                Comm.Parameters.AddWithValue("@NotifID", DbType.Int32).Value = Convert.ToInt32(NotifID);
+                Comm.Parameters.AddWithValue("@NotifID", DbType.Int32).Value = NotifID;
                 Comm.Parameters.Add("@SetDate", SqlDbType.DateTime).Value = SetDate;
                 // ExecuteNonQuery needs an open connection. One opened here is left open for the
                 // caller.
@@ -255,7 +255,7 @@ WHERE        (Tasks.EncodeType = 'Н')
             try
             {
                 SqlCommand Comm = new SqlCommand(SQL, Connection);
-                Comm.Parameters.AddWithValue("@NotifID", DbType.Int32).Value = Convert.ToInt32(NotifID);
+                Comm.Parameters.AddWithValue("@NotifID", DbType.Int32).Value = NotifID;
                 if (Connection.State == ConnectionState.Closed)
                 {
                     Connection.Open();
@@ -274,7 +274,7 @@ WHERE        (Tasks.EncodeType = 'Н')
             try
             {
                 SqlCommand Comm = new SqlCommand(SQL, Connection);
-                Comm.Parameters.AddWithValue("@NotifID", DbType.Int32).Value = Convert.ToInt32(NotifID);
+                Comm.Parameters.AddWithValue("@NotifID", DbType.Int32).Value = NotifID;
                 Comm.ExecuteNonQuery();
 
             }

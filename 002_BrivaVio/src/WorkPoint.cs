@@ -289,8 +289,6 @@ namespace BrivaVio
 
             // метод пока некорректно работает с аутентификацией Windows
             // запускаем процесс проводника
-            object[] args = new object[1];
-            args[0] = true;
 
             string corePath = string.Empty;
             try

@@ -80,7 +80,7 @@ public class ServicePointTests
             Assert.Contains(postponed, DueIds(point, 2));
             using (var conn = Connect())
             {
-                Assert.True(point.UpdateNotificationtDate(conn, postponed, DateTime.Now.AddHours(1)), point.LastError);
+                Assert.True(point.UpdateNotificationDate(conn, postponed, DateTime.Now.AddHours(1)), point.LastError);
                 Assert.True(point.DeleteNotification(conn, deleted), point.LastError);
             }
             int[] due = DueIds(point, 2);

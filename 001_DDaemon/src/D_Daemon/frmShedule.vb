@@ -113,14 +113,14 @@ Public Class frmShedule
             Dim DP As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
             Dim DBcon As New SqlClient.SqlConnection
             ApplyConnectionString(DBcon)
-            If Not DP.UpdateNotificationtDate(DBcon, CInt(Me.SheduleID), Z) Then
+            If Not DP.UpdateNotificationDate(DBcon, CInt(Me.SheduleID), Z) Then
                 MsgBox(DP.LastError, MsgBoxStyle.Critical, "Внимание!")
             End If
         Else
             Dim DP As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
             Dim DBcon As New SqlClient.SqlConnection
             ApplyConnectionString(DBcon)
-            If Not DP.UpdateNotificationtDate(DBcon, CInt(Me.SheduleID), Me.DatePicker.Value) Then
+            If Not DP.UpdateNotificationDate(DBcon, CInt(Me.SheduleID), Me.DatePicker.Value) Then
                 MsgBox(DP.LastError, MsgBoxStyle.Critical, "Внимание!")
             End If
         End If
