@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Hidden control that frmMain.LoadPlugins adds. LoadPlugins reads every dll in the Plugins folder
 ''' beside the program, creates each public class implementing IPlugin or ITalbeNexPlugin, adds it
-''' to frmMain.lPlugins or pelvedorIPlagin, and hands it one shared PluginMenuControl as its agent.
+''' to frmMain.lPlugins or pelvedorPlugins, and hands it one shared PluginMenuControl as its agent.
 ''' A file that is not a loadable plug-in assembly is skipped, and so is a class already in the
 ''' lists, since each sign-in calls LoadPlugins again.
 ''' </summary>
@@ -32,14 +32,14 @@ Public Class PluginHost
 
             For Each PluginType As Type In Types
                 If Not PluginType.IsClass OrElse PluginType.IsAbstract Then Continue For
-                If AppState.MainForm.lPlugins.Any(Function(p) p.GetType() Is PluginType) OrElse AppState.MainForm.pelvedorIPlagin.Any(Function(p) p.GetType() Is PluginType) Then Continue For
+                If AppState.MainForm.lPlugins.Any(Function(p) p.GetType() Is PluginType) OrElse AppState.MainForm.pelvedorPlugins.Any(Function(p) p.GetType() Is PluginType) Then Continue For
                 If GetType(IPlugin).IsAssignableFrom(PluginType) Then
                     Dim Plugin As IPlugin = CType(Activator.CreateInstance(PluginType), IPlugin)
                     AppState.MainForm.lPlugins.Add(Plugin)
                     Plugin.Initialize(Agent)
                 ElseIf GetType(PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin).IsAssignableFrom(PluginType) Then
                     Dim Plugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin = CType(Activator.CreateInstance(PluginType), PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin)
-                    AppState.MainForm.pelvedorIPlagin.Add(Plugin)
+                    AppState.MainForm.pelvedorPlugins.Add(Plugin)
                     Plugin.Initialize(Agent)
                 End If
             Next

@@ -92,7 +92,7 @@ Public Class LicenceAndPluginTests
             ' Each sign-in loads the plug-ins again; one already loaded is not added twice.
             main.LoadPlugins()
             main.LoadPlugins()
-            Assert.Single(main.pelvedorIPlagin)
+            Assert.Single(main.pelvedorPlugins)
             Assert.Single(main.MainToolStrip.Items.Find("ExamplePluginButton", False))
             Assert.True(main.ContextMenu.Items.ContainsKey("ExamplePluginMenuItem"))
 
@@ -103,7 +103,7 @@ Public Class LicenceAndPluginTests
             Assert.Empty(agent.ToolButtonItems)
 
             ' On exit the plug-in is disposed and takes its menu item away.
-            main.pelvedorIPlagin(0).Dispose()
+            main.pelvedorPlugins(0).Dispose()
             Assert.False(main.ContextMenu.Items.ContainsKey("ExamplePluginMenuItem"))
         Finally
             DisposeMain(main)

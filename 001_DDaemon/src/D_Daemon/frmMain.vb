@@ -42,7 +42,7 @@ Public Class frmMain
     ''' Both plugin lists are disposed and cleared on every exit path.
     ''' </summary>
     Public lPlugins As New List(Of IPlugin)
-    Public pelvedorIPlagin As New List(Of PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin)
+    Public pelvedorPlugins As New List(Of PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin)
 
     Public DataSource As DataSetMain
 
@@ -105,7 +105,7 @@ Public Class frmMain
 
         End Try
         Try
-            For Each pelvedorPlugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin In pelvedorIPlagin
+            For Each pelvedorPlugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin In pelvedorPlugins
                 pelvedorPlugin.Dispose()
                 pelvedorPlugin = Nothing
             Next
@@ -115,7 +115,7 @@ Public Class frmMain
         ' Once cleared, the disposal loops in frmMain_FormClosing, which Application.Exit
         ' triggers, have nothing left to dispose.
         lPlugins.Clear()
-        pelvedorIPlagin.Clear()
+        pelvedorPlugins.Clear()
 
         ' Application.Exit raises FormClosing with a reason other than UserClosing, so that
         ' handler runs its own save and clean-up after this one.
@@ -421,7 +421,7 @@ Public Class frmMain
 
                 End Try
                 Try
-                    For Each pelvedorPlugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin In pelvedorIPlagin
+                    For Each pelvedorPlugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin In pelvedorPlugins
                         pelvedorPlugin.Dispose()
                         pelvedorPlugin = Nothing
                     Next
@@ -429,7 +429,7 @@ Public Class frmMain
 
                 End Try
                 lPlugins.Clear()
-                pelvedorIPlagin.Clear()
+                pelvedorPlugins.Clear()
                 If Not (AppState.MonitorCallbackHandle = Nothing) AndAlso AppState.MonitorCallbackHandle.IsAllocated Then
                     AppState.MonitorCallbackHandle.Free()
                 End If
@@ -539,7 +539,7 @@ Public Class frmMain
 
             End Try
             Try
-                For Each pelvedorPlugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin In pelvedorIPlagin
+                For Each pelvedorPlugin As PelveDor_TalbeNex_PluginInterface.ITalbeNexPlugin In pelvedorPlugins
                     pelvedorPlugin.Dispose()
                     pelvedorPlugin = Nothing
                 Next
@@ -547,7 +547,7 @@ Public Class frmMain
 
             End Try
             lPlugins.Clear()
-            pelvedorIPlagin.Clear()
+            pelvedorPlugins.Clear()
         End If
     End Sub
 
@@ -923,26 +923,25 @@ Public Class frmMain
     ''' <summary>
     ''' Reading DontDockingMainWind also checks that the settings can be read. If it throws, every
     ''' TalbeNex* settings folder is deleted, the program is started again through the command from
-    ''' RunApplication, and this instance exits. IsHidden here is a local flag, separate from
-    ''' My.Settings.IsHidden.
+    ''' RunApplication, and this instance exits.
     ''' </summary>
     Private Sub Me_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Move
-        Dim IsHidden As Boolean
+        Dim settingsUnreadable As Boolean
         Try
             Dim dontDocking As Boolean = My.Settings.DontDockingMainWind
         Catch ex As Exception
-            IsHidden = True
+            settingsUnreadable = True
         End Try
 
-        If IsHidden = True Then
+        If settingsUnreadable = True Then
             ClearSettingsFolders()
-            Dim pp As String
-            pp = LicenseState.RunApplication(" window ")
+            Dim commandLine As String
+            commandLine = LicenseState.RunApplication(" window ")
             ' An empty command means nothing can be started; the user is told and the program
             ' still exits.
-            If pp.Length > 0 Then
+            If commandLine.Length > 0 Then
                 LicenseState.ShowLoading()
-                Shell("""""" & pp, AppWinStyle.MinimizedFocus, False, -1)
+                Shell("""""" & commandLine, AppWinStyle.MinimizedFocus, False, -1)
             Else
                 MsgBox("Сервер не найден или Вы не установили свободного заместителя", MsgBoxStyle.Critical, "Системная ошибка")
             End If
@@ -1160,7 +1159,7 @@ Public Class frmMain
     ''' instead of True.
     ''' </summary>
     Private Sub TimerUpdateTick(ByVal sender As Object, ByVal e As System.EventArgs) Handles UpdateTimer.Tick
-        If AppState.IsRetrying And AppState.RetryCount >= 5 Then
+        If AppState.IsRetrying And AppState.RetryCount >= AppState.DefaultRetryLimit Then
             AppState.RefreshJobs(Me, False)
         Else
             AppState.RefreshJobs(Me, True)
@@ -1531,7 +1530,7 @@ Public Class frmMain
     ''' Opens one task in the workflow client with the stored entry key. If it fails, this form is
     ''' activated and the error shown.
     ''' </summary>
-    Private Sub frmOpenTask(ByVal iJobid As Integer)
+    Private Sub OpenTask(ByVal iJobid As Integer)
 
         Dim Wp As WorkPoint = New WorkPoint(My.Settings.SQLServer.Trim(), My.Settings.DataBase.Trim(), My.Settings.TrastedConnection, AppState.UserName)
         If Not Wp.OpenJobForm(iJobid, AppState.EntryKey) Then
@@ -1696,11 +1695,11 @@ Public Class frmMain
 
     Private Sub JobsGrid_RowDoubleClick(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowActionEventArgs) Handles JobsGrid.RowDoubleClick
 
-        Dim cpr As Integer = AppState.CurrentJobs.GetLength(1)
-        Dim varcount As Integer
+        Dim jobCount As Integer = AppState.CurrentJobs.GetLength(1)
+        Dim readCount As Integer
         Dim ii As Integer
-        Dim varcontrol As Integer
-        Dim varbool As Boolean = True
+        Dim jobId As Integer
+        Dim allRead As Boolean = True
 
         If e.Row.RowType <> RowType.Record Then
             Exit Sub
@@ -1779,37 +1778,37 @@ Public Class frmMain
 
         ' Column 7 holds the task id and column 16 the read flag (0 means unread). A task id of 0
         ' opens nothing, but the read-flag pass below still runs.
-        varcontrol = CInt(e.Row.Cells(7).Value)
+        jobId = CInt(e.Row.Cells(7).Value)
         isRead = CInt(e.Row.Cells(16).Value)
-        varcount = CInt(e.Row.Cells("ReadCount").Value)
-        If varcontrol <> 0 Then
+        readCount = CInt(e.Row.Cells("ReadCount").Value)
+        If jobId <> 0 Then
             My.Forms.frmWait.Show()
             My.Forms.frmWait.Refresh()
             ' The row is marked read and its ReadCount raised only on the first open, so reopening
             ' a read task leaves the count alone.
             If isRead = 0 Then
                 e.Row.Cells(16).Value = 1
-                e.Row.Cells("ReadCount").Value = varcount + 1
+                e.Row.Cells("ReadCount").Value = readCount + 1
             End If
-            frmOpenTask(varcontrol)
+            OpenTask(jobId)
         End If
 
         ' CurrentJobs is indexed (field, job): field 0 holds the job id, field 6 a read flag, and
-        ' GetLength(1) is the job count. The opened job is flagged read. varbool stays True only
+        ' GetLength(1) is the job count. The opened job is flagged read. allRead stays True only
         ' if every other job already has a non-zero flag, e.g. flags [1, 0, 1] with the second job
         ' opened leaves all read.
-        For ii = 1 To cpr
-            If AppState.CurrentJobs(0, ii - 1) = varcontrol Then
+        For ii = 1 To jobCount
+            If AppState.CurrentJobs(0, ii - 1) = jobId Then
                 AppState.CurrentJobs(6, ii - 1) = 1
             Else
                 If AppState.CurrentJobs(6, ii - 1) = 0 Then
-                    varbool = False
+                    allRead = False
                 End If
             End If
         Next
         ' With nothing unread left, the animation stops on Stop_4, the same frame the animation
         ' cycle rests on.
-        If varbool Then
+        If allRead Then
             Me.AnimationTimer.Stop()
             Me.TrayIcon.Icon = My.Resources.Stop_4
         End If
@@ -1825,9 +1824,6 @@ Public Class frmMain
     ''' TaskID of 0 does nothing.
     ''' </summary>
     Public Sub ShowTask(ByVal TaskID As Integer)
-        Dim cpr As Integer = AppState.CurrentJobs.GetLength(1)
-        Dim varcontrol As Integer
-
         Dim cr As New Cryptofit(My.Settings.SQLServer.Trim(), AppState.EncryptedPassword, My.Settings.DataBase.Trim(), String.Empty)
         If Not cr.IsDemo() Then
             Dim ps As New Personality(My.Settings.DataBase.Trim)
@@ -1841,22 +1837,21 @@ Public Class frmMain
             End If
         End If
 
-        varcontrol = TaskID
-        If varcontrol <> 0 Then
+        If TaskID <> 0 Then
             My.Forms.frmWait.Show()
             My.Forms.frmWait.Refresh()
-            frmOpenTask(varcontrol)
+            OpenTask(TaskID)
         End If
     End Sub
 
     Private Sub JobsGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles JobsGrid.KeyDown
         If e.KeyCode = Keys.Enter Then
 
-            Dim cpr As Integer = AppState.CurrentJobs.GetLength(1)
-            Dim varcount As Integer
+            Dim jobCount As Integer = AppState.CurrentJobs.GetLength(1)
+            Dim readCount As Integer
             Dim ii As Integer
-            Dim varcontrol As Integer
-            Dim varbool As Boolean = True
+            Dim jobId As Integer
+            Dim allRead As Boolean = True
             ' Enter acts only on a record row; group headers and an empty grid are ignored.
             If Me.JobsGrid.CurrentRow Is Nothing OrElse Me.JobsGrid.CurrentRow.RowType <> RowType.Record Then Exit Sub
             Dim cr As New Cryptofit(My.Settings.SQLServer.Trim(), AppState.EncryptedPassword, My.Settings.DataBase.Trim(), String.Empty)
@@ -1873,31 +1868,31 @@ Public Class frmMain
                 End If
             End If
 
-            varcontrol = CInt(Me.JobsGrid.CurrentRow.Cells(7).Value)
+            jobId = CInt(Me.JobsGrid.CurrentRow.Cells(7).Value)
             isRead = CInt(Me.JobsGrid.CurrentRow.Cells(16).Value)
-            varcount = CInt(Me.JobsGrid.CurrentRow.Cells("ReadCount").Value)
-            If varcontrol <> 0 Then
+            readCount = CInt(Me.JobsGrid.CurrentRow.Cells("ReadCount").Value)
+            If jobId <> 0 Then
                 My.Forms.frmWait.Show()
                 My.Forms.frmWait.Refresh()
                 If isRead = 0 Then
                     Me.JobsGrid.CurrentRow.Cells(16).Value = 1
-                    Me.JobsGrid.CurrentRow.Cells("ReadCount").Value = varcount + 1
+                    Me.JobsGrid.CurrentRow.Cells("ReadCount").Value = readCount + 1
                 End If
-                frmOpenTask(varcontrol)
+                OpenTask(jobId)
             End If
 
             ' Same read-flag pass as on a double-click. Here the job list is not reloaded
             ' afterwards; only the grid is repainted.
-            For ii = 1 To cpr
-                If AppState.CurrentJobs(0, ii - 1) = varcontrol Then
+            For ii = 1 To jobCount
+                If AppState.CurrentJobs(0, ii - 1) = jobId Then
                     AppState.CurrentJobs(6, ii - 1) = 1
                 Else
                     If AppState.CurrentJobs(6, ii - 1) = 0 Then
-                        varbool = False
+                        allRead = False
                     End If
                 End If
             Next
-            If varbool Then
+            If allRead Then
                 Me.AnimationTimer.Stop()
                 Me.TrayIcon.Icon = My.Resources.Stop_4
             End If
@@ -1981,14 +1976,7 @@ Public Class frmMain
 
         pPlugin.Visible = False
         pPlugin.Name = "PluginLoader"
-
-        Dim myLocation As System.Drawing.Point = New System.Drawing.Point(0, 0)
-        Dim tmpObj As Object = myLocation
-
-        ' tmpObj is never Nothing, so the location is always (0, 0).
-        Dim locationVar As System.Drawing.Point = If(tmpObj Is Nothing, CType(Nothing, System.Drawing.Point), CType(tmpObj, System.Drawing.Point))
-
-        pPlugin.Location = locationVar
+        pPlugin.Location = New System.Drawing.Point(0, 0)
         Me.Controls.Add(pPlugin)
         CType(Me.Controls.Item("PluginLoader"), PluginHost).LoadPlugins()
     End Sub
@@ -2014,10 +2002,7 @@ Public Class frmMain
     End Sub
 
     Public Function GetUserID() As Long
-
-        Dim UserID As Long = AppState.ProfileId
-
-        Return UserID
+        Return AppState.ProfileId
     End Function
 
     ''' <summary>
@@ -2074,7 +2059,6 @@ Public Class frmMain
     ''' </summary>
     Public Function InDDGroups(ByVal GroupName As String, Optional ByVal Type As Integer = 1) As Boolean
         Dim inx As Integer
-        Dim ifl As Boolean = False
         For inx = 1 To ArDDGroups.Length
             Select Case Type
                 Case 1
@@ -2083,7 +2067,7 @@ Public Class frmMain
                     If ArDDGroups(inx - 1).GroupName?.ToUpper.Trim = GroupName.ToUpper.Trim Then Return True
             End Select
         Next
-        Return ifl
+        Return False
     End Function
 
     ''' <summary>
@@ -2091,17 +2075,16 @@ Public Class frmMain
     ''' </summary>
     Public Function InDDGroups(ByVal Groupid As Long) As Boolean
         Dim inx As Integer
-        Dim ifl As Boolean = False
 
         For inx = 1 To ArDDGroups.Length
             If ArDDGroups(inx - 1).Group_id = Groupid Then Return True
         Next
-        Return ifl
+        Return False
     End Function
 
     Public Sub ShowMessages(ByVal nJobId As Integer)
         Dim Wp As WorkPoint = New WorkPoint(My.Settings.SQLServer.Trim(), My.Settings.DataBase.Trim(), My.Settings.TrastedConnection, AppState.UserName)
-        If Not Wp.OpenJobTree(Convert.ToInt32(nJobId), AppState.EntryKey) Then
+        If Not Wp.OpenJobTree(nJobId, AppState.EntryKey) Then
             Me.Activate()
             MessageBox.Show(Wp.LastError)
         End If
@@ -2167,7 +2150,7 @@ Public Class frmMain
 
         Dim Wp As WorkPoint = New WorkPoint(My.Settings.SQLServer.Trim(), My.Settings.DataBase.Trim(), My.Settings.TrastedConnection, AppState.UserName)
 
-        Dim xmlString As String = Wp.GetStringJobTree(Convert.ToInt32(nJobId), AppState.EntryKey)
+        Dim xmlString As String = Wp.GetStringJobTree(nJobId, AppState.EntryKey)
         If xmlString = String.Empty And Not Wp.LastError = String.Empty Then
             xmlError = Wp.LastError
         Else
