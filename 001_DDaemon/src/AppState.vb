@@ -11,7 +11,7 @@ Imports D_Daemon
 ''' </summary>
 Module AppState
 
-#Region "PubDecalration"
+#Region "PublicDeclaration"
     Public IsStarted As Boolean
     ''' <summary>
     ''' Jobs are stored column-wise, seven rows per job, because ReDim Preserve can only grow the
@@ -34,7 +34,7 @@ Module AppState
     Public ConfigValueA As String
     Public ConfigValueB As String
     Public IsBusy As Boolean
-    Public EncryptedPassword, ReservedValueA, ReservedValueB As String
+    Public EncryptedPassword, SignedInUserName, SignedInEntryKey As String
     Public IsConfigLoaded As Boolean = False
     Public IsSilent As Boolean
     Public ProductName As String 'Version
@@ -53,7 +53,7 @@ Module AppState
     Private WithEvents oMonitor As clsCloseInactiveProcs.clsInactiveProcessMonitor
     Public MonitorCallbackHandle As System.Runtime.InteropServices.GCHandle
     Public ProcessNotActiveHandler As System.EventHandler
-    Public Declare Function SetWindowPos Lib "user32.dll" (ByVal p0 As Integer, ByVal p1 As Integer, ByVal p2 As Integer, ByVal p3 As Integer, ByVal p4 As Integer, ByVal p5 As Integer, ByVal p6 As UInt32) As Boolean
+    Public Declare Function SetWindowPos Lib "user32.dll" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal uFlags As UInt32) As Boolean
     Public DefaultRetryLimit As Integer = 5
     Public LoadCount, SaveCount, ErrorCount, WarnCount, SkipCount, RetryLimitCount As Integer
     Public LastRunAt, LastCheckAt, LastFlushAt, LastSaveAt, LastNotifyAt, LastUpdateAt As DateTime
@@ -79,39 +79,39 @@ Module AppState
                 End If
             End If
         Next
-        Dim formXXX As frmShedule
+        Dim newForm As frmShedule
         If liUsable Then
-            formXXX = New frmShedule
-            formXXX.NameTextBox.Text = inName
-            formXXX.TimeTextBox.Text = inJDate
-            formXXX.IdTextBox.Text = inJobID
-            formXXX.SheduleID = inShID
-            formXXX.JobID = inJobID
-            formXXX.TypeJob = inTypeJob
-            formXXX.ShID = inShID
+            newForm = New frmShedule
+            newForm.NameTextBox.Text = inName
+            newForm.TimeTextBox.Text = inJDate
+            newForm.IdTextBox.Text = inJobID
+            newForm.SheduleID = inShID
+            newForm.JobID = inJobID
+            newForm.TypeJob = inTypeJob
+            newForm.ShID = inShID
             ' An inTypeJob outside these four values still opens a form, with only the time
             ' tooltip set and the label left as designed.
             If inTypeJob = "Compress" Then
-                formXXX.HintToolTip.SetToolTip(formXXX.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Compress")
-                formXXX.HintToolTip.SetToolTip(formXXX.IdTextBox, "Click on to reset the ID of the new Available Compress")
-                formXXX.TypeLabel.Text = "New Available Compress"
+                newForm.HintToolTip.SetToolTip(newForm.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Compress")
+                newForm.HintToolTip.SetToolTip(newForm.IdTextBox, "Click on to reset the ID of the new Available Compress")
+                newForm.TypeLabel.Text = "New Available Compress"
             ElseIf inTypeJob = "Shrink" Then
-                formXXX.HintToolTip.SetToolTip(formXXX.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Shrink")
-                formXXX.HintToolTip.SetToolTip(formXXX.IdTextBox, "Click on to reset the ID of the new Available Shrink")
-                formXXX.TypeLabel.Text = "New Available Shrink"
+                newForm.HintToolTip.SetToolTip(newForm.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Shrink")
+                newForm.HintToolTip.SetToolTip(newForm.IdTextBox, "Click on to reset the ID of the new Available Shrink")
+                newForm.TypeLabel.Text = "New Available Shrink"
             ElseIf inTypeJob = "WarningCompressTime" Then
-                formXXX.HintToolTip.SetToolTip(formXXX.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Compress")
-                formXXX.HintToolTip.SetToolTip(formXXX.IdTextBox, "Click on to reset the ID of the new Available Compress")
-                formXXX.TypeLabel.Text = "New Waring Compress Time"
+                newForm.HintToolTip.SetToolTip(newForm.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Compress")
+                newForm.HintToolTip.SetToolTip(newForm.IdTextBox, "Click on to reset the ID of the new Available Compress")
+                newForm.TypeLabel.Text = "New Waring Compress Time"
             ElseIf inTypeJob = "AlarmCompressTime" Then
-                formXXX.HintToolTip.SetToolTip(formXXX.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Compress")
-                formXXX.HintToolTip.SetToolTip(formXXX.IdTextBox, "Click on to reset the ID of the new Available Compress")
-                formXXX.TypeLabel.Text = "New Alarm Compress Time"
+                newForm.HintToolTip.SetToolTip(newForm.NameTextBox, "Click On to Reset the Time you wish to verify the new Available Compress")
+                newForm.HintToolTip.SetToolTip(newForm.IdTextBox, "Click on to reset the ID of the new Available Compress")
+                newForm.TypeLabel.Text = "New Alarm Compress Time"
             End If
-            formXXX.HintToolTip.SetToolTip(formXXX.TimeTextBox, "This is the Available DataBase Name")
+            newForm.HintToolTip.SetToolTip(newForm.TimeTextBox, "This is the Available DataBase Name")
             ' SheduleForm always points to the most recently opened form; earlier forms stay open.
-            SheduleForm = formXXX
-            formXXX.Show()
+            SheduleForm = newForm
+            newForm.Show()
         End If
     End Sub
     Public Sub SaveExpandedGroups(ByRef inParent As frmMain)
@@ -215,18 +215,10 @@ Module AppState
 #Region "Refresh"
     Public Sub RefreshJobs(ByRef inParent As frmMain, ByVal incurrentJob As Boolean)
         Dim liShowChanged As Boolean = False
-        Dim liGrupos() As Object
+        Dim jobQueueProcesses() As Object
         Dim liStep, liRowAct As Integer
         Dim liEstaba As Boolean
-        Dim poi As Point = New Point
         Dim liRowPos As Integer
-        Dim rstJobLogData As DataSetMain.SheduleDataTable
-        Dim objJQLog As IdLookupTableAdapter
-        Dim lsDatabase As String
-        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
-        lsDatabase = My.Settings.DataBase.Trim
-        objJQLog = New IdLookupTableAdapter
-        rstJobLogData = New DataSetMain.SheduleDataTable
         ' liStep records the last step reached, so the error balloon can say where a refresh
         ' failed. Steps 5 and 6 are only set in RefreshJobsBackground.
         liStep = -1
@@ -236,7 +228,7 @@ Module AppState
         ' so a refresh does not collapse the operator's groups.
         SaveExpandedGroups(inParent)
         AllJobsComplete = True
-        MainForm.TrayIcon.Text = CType("TalbeNex is Running-  " & AppTitle, String).PadRight(60).Trim
+        MainForm.TrayIcon.Text = ("TalbeNex is Running-  " & AppTitle).PadRight(60).Trim
         Dim i, j As Integer
         Dim llCheckFlush As Boolean
         Dim liPassAdd, liDataBaseAdd, liTimeLeft As Integer
@@ -252,10 +244,10 @@ Module AppState
             End If
 
             liStep = 3
-            liGrupos = Process.GetProcessesByName("JobQueue")
+            jobQueueProcesses = Process.GetProcessesByName("JobQueue")
             liStep = 4
             llCheckFlush = False
-            If liGrupos.Length = 0 Then
+            If jobQueueProcesses.Length = 0 Then
                 llCheckFlush = True
             Else
                 llCheckFlush = False
@@ -270,7 +262,6 @@ Module AppState
             ' Schedule notices are checked only when the Shedule setting is on and either no
             ' JobQueue process is running or the notice list form is open.
             If llCheckFlush = True And My.Settings.Shedule = True Then
-                Dim DirConn As New BrivaVio.EntryPoint(My.Settings.SQLServer.Trim, My.Settings.DataBase.Trim, My.Settings.TrastedConnection, UserName)
                 ' CurrentEntryParams must already be set by LoadEntryParams. If it is Nothing this
                 ' line throws, and the refresh fails at step 4.
                 ClientVersion = CurrentEntryParams.ClientVersion
@@ -346,7 +337,7 @@ Module AppState
                 Dim liRowCOntador As Integer
                 liRows = inParent.MainDataSet.Jobs.Rows.Count
                 liRowsBN = 0
-                MainForm.TrayIcon.Text = CType("TalbeNex is Checking JobQueue to Monitor" & inParent.MainDataSet.Jobs.Rows.Count.ToString, String).PadRight(60).Trim
+                MainForm.TrayIcon.Text = ("TalbeNex is Checking JobQueue to Monitor" & inParent.MainDataSet.Jobs.Rows.Count.ToString).PadRight(60).Trim
                 liStep = 11
                 For liRowCOntador = 1 To liRows
                     ' Only the second dimension grows, which is why each job is a column. The
@@ -555,15 +546,11 @@ Module AppState
     ''' </summary>
     Public Sub RefreshJobsBackground(ByRef inParent As frmMain, ByVal incurrentJob As Boolean)
         Dim liShowChanged As Boolean = False
-        Dim liGrupos() As Object
+        Dim jobQueueProcesses() As Object
         Dim liStep, liRowAct As Integer
         Dim liEstaba As Boolean
-        Dim poi As Point = New Point
         Dim rstJobLogData As DataSetMain.SheduleDataTable
         Dim objJQLog As IdLookupTableAdapter
-        Dim lsDatabase As String
-        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
-        lsDatabase = My.Settings.DataBase.Trim
         objJQLog = New IdLookupTableAdapter
         rstJobLogData = New DataSetMain.SheduleDataTable
         liStep = -1
@@ -573,7 +560,7 @@ Module AppState
         SaveExpandedGroups(inParent)
 
         AllJobsComplete = True
-        MainForm.TrayIcon.Text = CType("TalbeNex is Running-  " & AppTitle, String).PadRight(60).Trim
+        MainForm.TrayIcon.Text = ("TalbeNex is Running-  " & AppTitle).PadRight(60).Trim
         Dim i, j As Integer
         Dim liPassAdd, liDataBaseAdd, liTimeLeft As Integer
         Try
@@ -586,11 +573,11 @@ Module AppState
             End If
 
             liStep = 3
-            liGrupos = Process.GetProcessesByName("JobQueue")
+            jobQueueProcesses = Process.GetProcessesByName("JobQueue")
             liStep = 4
             ' Here only the absence of a JobQueue process decides the notice check; an open list
             ' form does not.
-            If liGrupos.Length = 0 And My.Settings.Shedule = True Then
+            If jobQueueProcesses.Length = 0 And My.Settings.Shedule = True Then
                 ApplyConnectionString(objJQLog.GetConnection)
                 liStep = 5
                 objJQLog.Fill2(rstJobLogData, ProfileId)
@@ -617,7 +604,7 @@ Module AppState
                 Dim liRowCOntador As Integer
                 liRows = inParent.MainDataSet.Jobs.Rows.Count
                 liRowsBN = 0
-                MainForm.TrayIcon.Text = CType("TalbeNex is Checking JobQueue to Monitor" & inParent.MainDataSet.Jobs.Rows.Count.ToString, String).PadRight(60).Trim
+                MainForm.TrayIcon.Text = ("TalbeNex is Checking JobQueue to Monitor" & inParent.MainDataSet.Jobs.Rows.Count.ToString).PadRight(60).Trim
                 liStep = 11
                 For liRowCOntador = 1 To liRows
                     ReDim Preserve CurrentJobs(6, liRowCOntador - 1)
@@ -886,20 +873,13 @@ Module AppState
         Dim objOLEOBJ As Object
         Dim dataSource As String
         Dim objOLE, CmdOLE, objPaths As Object
-        Dim lsVersion As String
         Dim lblnDB As Boolean
-        Dim brid As Integer
+        Dim liInitResult As Integer
         Dim objStatus As Object
-        Dim lstCrime As String
+        Dim lsError As String
         Dim objCmd As Object
-        Dim lsDatabase, lsKey As String
-        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
-        lsDatabase = My.Settings.DataBase.Trim
-        Dim lsUser As String = UserName
-        lsKey = EntryKey
-        brid = 0
-        lsVersion = String.Empty
-        lstCrime = "You need to initialize the Master Data Base"
+        liInitResult = 0
+        lsError = "You need to initialize the Master Data Base"
         lblnDB = False
         IsConfigLoaded = False
 
@@ -915,13 +895,13 @@ Module AppState
 
         Try
             With objOLE
-                brid = .Init(dataSource)
+                liInitResult = .Init(dataSource)
             End With
         Catch ex As Exception
             inError = True
             Exit Sub
         End Try
-        Select Case brid
+        Select Case liInitResult
             Case 0
 
             Case 1
@@ -929,16 +909,16 @@ Module AppState
             Case 2
 
             Case -3
-                lstCrime = "No se pudo encontrar el Servidor para conectarse programa."
+                lsError = "No se pudo encontrar el Servidor para conectarse programa."
             Case -4
-                lstCrime = "Problemas con la configuracion del Servidor"
+                lsError = "Problemas con la configuracion del Servidor"
             Case -5
-                lstCrime = "Contraseña de Acceso a Codigo de Encriptacion incorrecto"
+                lsError = "Contraseña de Acceso a Codigo de Encriptacion incorrecto"
             Case Else
-                lstCrime = lstCrime & ": Error" & brid
+                lsError = lsError & ": Error" & liInitResult
         End Select
         ' Negative results from Init stop loading; 0, 1 and 2 continue.
-        If brid < 0 Then
+        If liInitResult < 0 Then
             objOLE = Nothing
 
             GC.Collect()
@@ -1058,20 +1038,13 @@ Module AppState
         Dim objOLEOBJ As Object
         Dim dataSource As String
         Dim objOLE, CmdOLE, objPaths As Object
-        Dim lsVersion As String
         Dim lblnDB As Boolean
-        Dim brid As Integer
+        Dim liInitResult As Integer
         Dim objStatus As Object
-        Dim lstCrime As String
+        Dim lsError As String
         Dim objCmd As Object
-        Dim lsDatabase, lsKey As String
-        Dim lsSQLServer As String = My.Settings.SQLServer.Trim
-        lsDatabase = My.Settings.DataBase.Trim
-        Dim lsUser As String = UserName
-        lsKey = EntryKey
-        brid = 0
-        lsVersion = String.Empty
-        lstCrime = "You need to initialize the Master Data Base"
+        liInitResult = 0
+        lsError = "You need to initialize the Master Data Base"
         lblnDB = False
         IsConfigLoaded = False
 
@@ -1087,13 +1060,13 @@ Module AppState
 
         Try
             With objOLE
-                brid = .Init(dataSource)
+                liInitResult = .Init(dataSource)
             End With
         Catch ex As Exception
             MsgBox("Unable to initialize the OLE server: " & ex.Message, MsgBoxStyle.Critical)
             Exit Sub
         End Try
-        Select Case brid
+        Select Case liInitResult
             Case 0
 
             Case 1
@@ -1101,17 +1074,17 @@ Module AppState
             Case 2
 
             Case -3
-                lstCrime = "No se pudo encontrar el Servidor para conectarse programa."
+                lsError = "No se pudo encontrar el Servidor para conectarse programa."
             Case -4
-                lstCrime = "Problemas con la configuracion del Servidor"
+                lsError = "Problemas con la configuracion del Servidor"
             Case -5
-                lstCrime = "Contraseña de Acceso a Codigo de Encriptacion incorrecto"
+                lsError = "Contraseña de Acceso a Codigo de Encriptacion incorrecto"
             Case Else
-                lstCrime = lstCrime & ": Error" & brid
+                lsError = lsError & ": Error" & liInitResult
         End Select
-        If brid < 0 Then
+        If liInitResult < 0 Then
             objOLE = Nothing
-            MsgBox(lstCrime, MsgBoxStyle.Critical)
+            MsgBox(lsError, MsgBoxStyle.Critical)
 
             GC.Collect()
             GC.WaitForPendingFinalizers()
@@ -1485,13 +1458,13 @@ Module AppState
         Dim pubCn As SqlClient.SqlConnection
         Dim ReturnData As Integer = My.Settings.TimeFlush
         pubCn = New SqlClient.SqlConnection
-        Dim DirConn As DDLaminaria.Personality
-        Dim lsAlert, lsDatabase, lsPass As String
+        Dim determinePass As DDLaminaria.Personality
+        Dim lsSQL, lsDatabase, lsPass As String
         Dim lsSQLServer As String = My.Settings.SQLServer.Trim
         lsDatabase = My.Settings.DataBase.Trim
         Dim lsDataTemp As String = "Data Source=" & lsSQLServer
-        DirConn = New DDLaminaria.Personality(EncryptedPassword)
-        lsPass = DirConn.GetTalbeNexPassword
+        determinePass = New DDLaminaria.Personality(EncryptedPassword)
+        lsPass = determinePass.GetTalbeNexPassword
 
         pubCn.ConnectionString = "workstation id=" & lsSQLServer & ";packet size=4096;user id=sa;Initial Catalog=" & lsDatabase & ";" & lsDataTemp & ";Password=" & lsPass
         Try
@@ -1507,7 +1480,7 @@ Module AppState
         Dim cmd As SqlClient.SqlCommand
         Dim rst As SqlClient.SqlDataReader
         'Pregunto por grupos de TALBENEX
-        lsAlert = "SELECT MasFu1 FROM BUSU01 WHERE  FncID='DDTimeEmail'"
+        lsSQL = "SELECT MasFu1 FROM BUSU01 WHERE  FncID='DDTimeEmail'"
         If pubCn.State = ConnectionState.Open Then
             Try
                 ' Members of the UseDDDefaultTimeToFlush group keep the stored value and get
@@ -1517,7 +1490,7 @@ Module AppState
                     My.Settings.ChangeTimeFlush = True
 
                 Else
-                    cmd = New SqlClient.SqlCommand(lsAlert, pubCn)
+                    cmd = New SqlClient.SqlCommand(lsSQL, pubCn)
                     rst = cmd.ExecuteReader
                     My.Settings.ChangeTimeFlush = False
                     If rst.HasRows Then
@@ -1562,13 +1535,13 @@ Module AppState
         Dim pubCn As SqlClient.SqlConnection
         Dim ReturnData As Integer = My.Settings.UpdateTime
         pubCn = New SqlClient.SqlConnection
-        Dim DirConn As DDLaminaria.Personality
-        Dim lsAlert, lsDatabase, lsPass As String
+        Dim determinePass As DDLaminaria.Personality
+        Dim lsSQL, lsDatabase, lsPass As String
         Dim lsSQLServer As String = My.Settings.SQLServer.Trim
         lsDatabase = My.Settings.DataBase.Trim
         Dim lsDataTemp As String = "Data Source=" & lsSQLServer
-        DirConn = New DDLaminaria.Personality(EncryptedPassword)
-        lsPass = DirConn.GetTalbeNexPassword
+        determinePass = New DDLaminaria.Personality(EncryptedPassword)
+        lsPass = determinePass.GetTalbeNexPassword
 
 
         pubCn.ConnectionString = "workstation id=" & lsSQLServer & ";packet size=4096;user id=sa;Initial Catalog=" & lsDatabase & ";" & lsDataTemp & ";Password=" & lsPass
@@ -1583,7 +1556,7 @@ Module AppState
         Dim cmd As SqlClient.SqlCommand
         Dim rst As SqlClient.SqlDataReader
         'Pregunto por grupos de TALBENEX
-        lsAlert = "SELECT StrField FROM BUSU01 WHERE   FncID='DDFreqToUpdate'"
+        lsSQL = "SELECT StrField FROM BUSU01 WHERE   FncID='DDFreqToUpdate'"
         If pubCn.State = ConnectionState.Open Then
             Try
                 If MainForm.InDDGroups("UseDDDefaultUpdateTime", 1) Then
@@ -1591,7 +1564,7 @@ Module AppState
                     My.Settings.ChangeUpdateTime = True
 
                 Else
-                    cmd = New SqlClient.SqlCommand(lsAlert, pubCn)
+                    cmd = New SqlClient.SqlCommand(lsSQL, pubCn)
                     rst = cmd.ExecuteReader
                     If rst.HasRows Then
                         rst.Read()
@@ -1698,8 +1671,6 @@ Module AppState
     <MethodImpl(MethodImplOptions.NoInlining Or MethodImplOptions.NoOptimization)> _
     Public Sub ShowFlushDialog()
 
-        Dim dialana As DialogResult
-
         Dim Frm As New frmFlush3
 
         ' Places the form with its right edge at the right of the primary work area and its top at
@@ -1710,7 +1681,7 @@ Module AppState
         ' The main form's context menu is disabled while the modal dialog is open, so no other
         ' action can start from it. It is enabled again once the dialog closes.
         MainForm.ContextMenu.Enabled = False
-        dialana = Frm.ShowDialog(MainForm)
+        Frm.ShowDialog(MainForm)
         MainForm.ContextMenu.Enabled = True
         Frm.Dispose()
 

@@ -98,8 +98,8 @@ Public Class frmLogin
             My.Settings.LastUser = UsernameTextBox.Text
             UserName = UsernameTextBox.Text
             EntryKey = PasswordTextBox.Text
-            ReservedValueA = UsernameTextBox.Text
-            ReservedValueB = PasswordTextBox.Text
+            SignedInUserName = UsernameTextBox.Text
+            SignedInEntryKey = PasswordTextBox.Text
             LoginForm = Me
 
             MainForm.TemporaryLockMenuItem.Visible = Not (My.Settings.TrastedConnection)
@@ -127,8 +127,8 @@ Public Class frmLogin
 
         ' On failure this puts back the name and key stored at the last successful sign-in; on
         ' success both values are the ones just entered.
-        UserName = ReservedValueA
-        EntryKey = ReservedValueB
+        UserName = SignedInUserName
+        EntryKey = SignedInEntryKey
 
         Enabled = True
 
@@ -227,7 +227,7 @@ Public Class frmLogin
         End If
     End Sub
 
-    Private Sub FormLogin(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmLogin_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         If gDebug = True And Not userLogon Then
             e.Cancel = True
@@ -255,7 +255,7 @@ Public Class frmLogin
 
     End Sub
 
-    Private Sub btnGO_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
+    Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Call OpenHelpFile()
     End Sub
 
