@@ -17,7 +17,7 @@ Public NotInheritable Class PluginMenuControl
         Return AppState.UserName
     End Function
 
-#Region "MehtodsAgent"
+#Region "MethodsAgent"
     Public Function IsCurrUserOSAuth() As Boolean Implements ITalbeNexAgent.IsCurrUserOSAuth
         Return My.Settings.TrastedConnection
     End Function
@@ -27,16 +27,14 @@ Public NotInheritable Class PluginMenuControl
     End Function
 
     Public Function CreateQuery() As IB_Alt_Query Implements ITalbeNexAgent.CreateQuery
-        Dim q As IB_Alt_Query
         Dim SQLServer = My.Settings.SQLServer.Trim()
         Dim DataBase = My.Settings.DataBase.Trim()
-        Dim DDPluginAgentUSer As String = "PLUGIN_AGENT_LOGIN"
+        Dim DDPluginAgentUser As String = "PLUGIN_AGENT_LOGIN"
 
         Dim pers As New DDLaminaria.Personality(AppState.EncryptedPassword)
-        Dim DDPluginAgenPassword As String = pers.GetTalbeNexPassword()
+        Dim DDPluginAgentPassword As String = pers.GetTalbeNexPassword()
 
-        q = New B_Alt_dbQuery.B_Alt_Query(SQLServer, DataBase, False, DDPluginAgentUSer, DDPluginAgenPassword)
-        Return q
+        Return New B_Alt_dbQuery.B_Alt_Query(SQLServer, DataBase, False, DDPluginAgentUser, DDPluginAgentPassword)
     End Function
 
 

@@ -10,7 +10,7 @@ Public Class frmFlush3
             Return True
         End Get
     End Property
-    Private Sub frmFlush3_FormClosing1(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmFlush3_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only OK stops the monitor. The timeout also sets OK, so an ignored dialog ends
         ' monitoring.
         If Me.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -22,8 +22,8 @@ Public Class frmFlush3
         End If
     End Sub
     Private Sub frmFlush3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Keep equal to ProgressBar1.Maximum (30); each 1000 ms tick subtracts one.
-        CloseTimeOut = 30
+        ' Counts down from the progress bar's maximum; each 1000 ms tick subtracts one.
+        CloseTimeOut = ProgressBar1.Maximum
         ' Reparenting onto the banner lets the transparent label backgrounds show its image.
         Label1.Parent = PictureBox1
         Label2.Parent = PictureBox1

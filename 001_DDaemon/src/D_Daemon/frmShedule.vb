@@ -27,7 +27,7 @@ Public Class frmShedule
     ''' Both radio buttons share one group box, so unchecking the first also fires this handler,
     ''' which covers both states.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FirstRadioButton.CheckedChanged
+    Private Sub FirstRadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FirstRadioButton.CheckedChanged
         If Me.FirstRadioButton.Checked = True Then
             Me.AmountNumericUpDown.Enabled = True
             Me.PeriodComboBox.Enabled = True
@@ -97,23 +97,23 @@ Public Class frmShedule
         Me.Close()
     End Sub
     Private Sub btnShedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SheduleButton.Click
-        Dim Z As Date
-        Z = Now
+        Dim newDate As Date
+        newDate = Now
         If Me.FirstRadioButton.Checked = True Then
             ' The index follows the item order Дней, Часов, Минут; for example, at 14:50 with 10
-            ' and index 2, Z becomes 15:00.
+            ' and index 2, newDate becomes 15:00.
             Select Case Me.PeriodComboBox.SelectedIndex
                 Case 0
-                    Z = DateAdd(DateInterval.Day, Me.AmountNumericUpDown.Value, Z)
+                    newDate = DateAdd(DateInterval.Day, Me.AmountNumericUpDown.Value, newDate)
                 Case 1
-                    Z = DateAdd(DateInterval.Hour, Me.AmountNumericUpDown.Value, Z)
+                    newDate = DateAdd(DateInterval.Hour, Me.AmountNumericUpDown.Value, newDate)
                 Case 2
-                    Z = DateAdd(DateInterval.Minute, Me.AmountNumericUpDown.Value, Z)
+                    newDate = DateAdd(DateInterval.Minute, Me.AmountNumericUpDown.Value, newDate)
             End Select
             Dim DP As New BrivaVio.ServicePoint(ServerVersion, ClientVersion)
             Dim DBcon As New SqlClient.SqlConnection
             ApplyConnectionString(DBcon)
-            If Not DP.UpdateNotificationDate(DBcon, CInt(Me.SheduleID), Z) Then
+            If Not DP.UpdateNotificationDate(DBcon, CInt(Me.SheduleID), newDate) Then
                 MsgBox(DP.LastError, MsgBoxStyle.Critical, "Внимание!")
             End If
         Else
@@ -154,14 +154,14 @@ Public Class frmShedule
                 Dim NewList As New frmListShedule
 
                 For i As Integer = 1 To dt.Rows.Count
-                    Dim RIDS As Janus.Windows.GridEX.GridEXRow = NewList.GetGridEX.AddItem
-                    RIDS.BeginEdit()
-                    RIDS.Cells("agendaLancement").Value = dt.Rows(i - 1).Item("SourceId")
-                    RIDS.Cells("uniqueName").Value = dt.Rows(i - 1).Item("WrkSubject")
-                    RIDS.Cells("dtExecute").Value = dt.Rows(i - 1).Item("SuspendTime")
-                    RIDS.Cells("lngInterval").Value = dt.Rows(i - 1).Item("XRecID")
-                    RIDS.Cells("strAgendaStatus").Value = dt.Rows(i - 1).Item("SourceType")
-                    RIDS.EndEdit()
+                    Dim row As Janus.Windows.GridEX.GridEXRow = NewList.GetGridEX.AddItem
+                    row.BeginEdit()
+                    row.Cells("agendaLancement").Value = dt.Rows(i - 1).Item("SourceId")
+                    row.Cells("uniqueName").Value = dt.Rows(i - 1).Item("WrkSubject")
+                    row.Cells("dtExecute").Value = dt.Rows(i - 1).Item("SuspendTime")
+                    row.Cells("lngInterval").Value = dt.Rows(i - 1).Item("XRecID")
+                    row.Cells("strAgendaStatus").Value = dt.Rows(i - 1).Item("SourceType")
+                    row.EndEdit()
                 Next
                 ' Stored before Show so later refreshes find and reuse this instance.
                 ListSheduleForm = NewList
@@ -171,14 +171,14 @@ Public Class frmShedule
                 ' empty.
                 ListSheduleForm.GetGridEX.ClearItems()
                 For i As Integer = 1 To dt.Rows.Count
-                    Dim RIDS As Janus.Windows.GridEX.GridEXRow = ListSheduleForm.GetGridEX.AddItem
-                    RIDS.BeginEdit()
-                    RIDS.Cells("agendaLancement").Value = dt.Rows(i - 1).Item("SourceId")
-                    RIDS.Cells("uniqueName").Value = dt.Rows(i - 1).Item("WrkSubject")
-                    RIDS.Cells("dtExecute").Value = dt.Rows(i - 1).Item("SuspendTime")
-                    RIDS.Cells("lngInterval").Value = dt.Rows(i - 1).Item("XRecID")
-                    RIDS.Cells("strAgendaStatus").Value = dt.Rows(i - 1).Item("SourceType")
-                    RIDS.EndEdit()
+                    Dim row As Janus.Windows.GridEX.GridEXRow = ListSheduleForm.GetGridEX.AddItem
+                    row.BeginEdit()
+                    row.Cells("agendaLancement").Value = dt.Rows(i - 1).Item("SourceId")
+                    row.Cells("uniqueName").Value = dt.Rows(i - 1).Item("WrkSubject")
+                    row.Cells("dtExecute").Value = dt.Rows(i - 1).Item("SuspendTime")
+                    row.Cells("lngInterval").Value = dt.Rows(i - 1).Item("XRecID")
+                    row.Cells("strAgendaStatus").Value = dt.Rows(i - 1).Item("SourceType")
+                    row.EndEdit()
                 Next
             End If
         End If
