@@ -213,7 +213,7 @@ Module AppState
 #End Region
 
 #Region "Refresh"
-    Public Sub RefreshJobs(ByRef inParent As frmMain, ByVal incurrentJob As Boolean)
+    Public Sub RefreshJobs(ByRef inParent As frmMain, ByVal inRetryOnError As Boolean)
         Dim liShowChanged As Boolean = False
         Dim jobQueueProcesses() As Object
         Dim liStep, liRowAct As Integer
@@ -463,10 +463,10 @@ Module AppState
                 inParent.UpdateTimer.Interval = (My.Settings.UpdateTime * 1000 * 60)
             End If
         Catch ex As Exception
-            ' A failed refresh started with incurrentJob = True switches to a 5-second retry and
+            ' A failed refresh started with inRetryOnError = True switches to a 5-second retry and
             ' counts attempts in RetryCount. Otherwise the error is shown in a balloon and the
             ' normal interval is restored.
-            If Not incurrentJob Then
+            If Not inRetryOnError Then
 
                 inParent.TrayIcon.ShowBalloonTip(1, "Computer: " & AppTitle, "Problem while Refreshing Information (step=" & liStep.ToString.Trim & "): " & ex.Message, ToolTipIcon.Error)
                 IsRetrying = False
@@ -544,7 +544,7 @@ Module AppState
     ''' Background variant of RefreshJobs. Notices come from Fill2 and always open one form each.
     ''' The row position is not restored, and the layout and window settings are not saved.
     ''' </summary>
-    Public Sub RefreshJobsBackground(ByRef inParent As frmMain, ByVal incurrentJob As Boolean)
+    Public Sub RefreshJobsBackground(ByRef inParent As frmMain, ByVal inRetryOnError As Boolean)
         Dim liShowChanged As Boolean = False
         Dim jobQueueProcesses() As Object
         Dim liStep, liRowAct As Integer
@@ -711,7 +711,7 @@ Module AppState
                 inParent.UpdateTimer.Interval = (My.Settings.UpdateTime * 1000 * 60)
             End If
         Catch ex As Exception
-            If Not incurrentJob Then
+            If Not inRetryOnError Then
                 inParent.TrayIcon.ShowBalloonTip(1, "Computer: " & AppTitle, "Problem while Refreshing Information (step=" & liStep.ToString.Trim & "): " & ex.Message, ToolTipIcon.Error)
                 IsRetrying = False
                 RetryCount = 0

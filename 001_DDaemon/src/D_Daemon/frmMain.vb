@@ -1085,8 +1085,8 @@ Public Class frmMain
                 ' the step number: "Resource_140" gives 140. A value missing from the cases below
                 ' leaves both the icon and CurrentIcon unchanged, so the timer keeps ticking
                 ' without progress.
-                Dim newIcon As Integer = CInt(Mid(Me.CurrentIcon, 10, 3))
-                Select Case newIcon
+                Dim frameStep As Integer = CInt(Mid(Me.CurrentIcon, 10, 3))
+                Select Case frameStep
                     Case 0
                         Me.TrayIcon.Icon = My.Resources.Stop_5
                         Me.CurrentIcon = "Resource_020"
@@ -1920,7 +1920,7 @@ Public Class frmMain
     ''' </summary>
     Private Function JobsGrid_ColumnCalcValue(ByVal e As Janus.Windows.GridEX.GridEXRow) As Object
 
-        Dim children As Integer = 0
+        Dim unreadCount As Integer = 0
         Dim aList(,) As Integer = New Integer(1, 0) {}
         Dim aCountList(,) As Integer = New Integer(1, 0) {}
 
@@ -1928,31 +1928,31 @@ Public Class frmMain
         ' non-negative RowIndex on the first child is taken to mean the children are records.
         If e.GetChildRows()(0).RowIndex >= 0 Then
 
-            Dim j As Janus.Windows.GridEX.GridEXRow
-            For Each j In e.GetChildRows
+            Dim childRow As Janus.Windows.GridEX.GridEXRow
+            For Each childRow In e.GetChildRows
 
-                If j.RowType = RowType.Record Then
-                    If j.Cells(16).Value = 0 Then
-                        children = children + 1
+                If childRow.RowType = RowType.Record Then
+                    If childRow.Cells(16).Value = 0 Then
+                        unreadCount = unreadCount + 1
                     End If
                 End If
             Next
 
             ' Children counts every direct child, while the unread count takes only Record rows.
             aCountList(0, 0) = e.Children
-            aCountList(1, 0) = children
+            aCountList(1, 0) = unreadCount
             Return aCountList
 
         Else
 
             ' A row that is neither a record parent nor a group header returns (0, 0).
             If e.RowType = RowType.GroupHeader Then
-                Dim i As Janus.Windows.GridEX.GridEXRow
+                Dim childHeader As Janus.Windows.GridEX.GridEXRow
 
-                For Each i In e.GetChildRows
+                For Each childHeader In e.GetChildRows
 
-                    If i.RowType = RowType.GroupHeader Then
-                        aList = JobsGrid_ColumnCalcValue(i)
+                    If childHeader.RowType = RowType.GroupHeader Then
+                        aList = JobsGrid_ColumnCalcValue(childHeader)
                         aCountList(0, 0) = aCountList(0, 0) + aList(0, 0)
                         aCountList(1, 0) = aCountList(1, 0) + aList(1, 0)
                     End If
