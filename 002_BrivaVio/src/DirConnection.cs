@@ -275,17 +275,17 @@ namespace BrivaVio
             GC.WaitForPendingFinalizers();
             GC.Collect();
 
-            AppDomain CurrentDomain = null;
-            object o = null;
+            AppDomain WrapperDomain = null;
+            object wrapper = null;
 
             string strLoc = Assembly.GetExecutingAssembly().Location;
             string pth = System.IO.Path.GetDirectoryName(strLoc);
 
-            string pthDll1 = System.IO.Path.Combine(pth, "SBSessionServerManager.dll");
+            string pthManagerDll = System.IO.Path.Combine(pth, "SBSessionServerManager.dll");
             pth = System.IO.Path.Combine(pth, "ElriNex.dll");
             // The session manager step runs only when both assemblies sit beside the executing
             // assembly. Otherwise the method returns after the local Close alone.
-            if (System.IO.File.Exists(pthDll1) && System.IO.File.Exists(pth))
+            if (System.IO.File.Exists(pthManagerDll) && System.IO.File.Exists(pth))
             {
                 // A failure here is added to the message, and the domain is still unloaded below.
                 try
@@ -294,8 +294,8 @@ namespace BrivaVio
                     // unloaded together with the domain below.
                     ItemName = "ElriNex.SrvMngWrapper";
                     ItemType = ItemTypes.IsObject;
-                    CurrentDomain = AppDomain.CreateDomain("ThisAppDomain");
-                    o = CurrentDomain.CreateInstanceFromAndUnwrap(pth,
+                    WrapperDomain = AppDomain.CreateDomain("ThisAppDomain");
+                    wrapper = WrapperDomain.CreateInstanceFromAndUnwrap(pth,
                         "ElriNex.SrvMngWrapper",
                         false,
                         BindingFlags.Instance | BindingFlags.Public | BindingFlags.CreateInstance,
@@ -309,11 +309,11 @@ namespace BrivaVio
                     // CloseConnection.
                     ItemName = "CloseConnection";
                     ItemType = ItemTypes.IsMethod;
-                    o.GetType().InvokeMember(
+                    wrapper.GetType().InvokeMember(
                         "CloseConnection",
                         BindingFlags.InvokeMethod,
                         null,
-                        o,
+                        wrapper,
                         PrevData);
                 }
                 catch (Exception exc)
@@ -323,10 +323,10 @@ namespace BrivaVio
             }
 
             // The domain is unloaded only if it was created.
-            if (CurrentDomain != null)
+            if (WrapperDomain != null)
             {
-                AppDomain.Unload(CurrentDomain);
-                CurrentDomain = null;
+                AppDomain.Unload(WrapperDomain);
+                WrapperDomain = null;
             }
 
             GC.Collect();

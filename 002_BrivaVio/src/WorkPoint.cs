@@ -512,14 +512,14 @@ namespace BrivaVio
             }
 
             // паттерн попытки запуска объекта UIntegr.
-            object o = null;
+            object integration = null;
 
             // Создание экземпляра объекта UIntegr.
             if (_LastError == string.Empty)
             {
                 try
                 {
-                    o = Microsoft.VisualBasic.Interaction.CreateObject("UnifiedISBuilderIntegrationLibrary.Connect");
+                    integration = Microsoft.VisualBasic.Interaction.CreateObject("UnifiedISBuilderIntegrationLibrary.Connect");
                 }
                 catch (Exception exc)
                 {
@@ -552,7 +552,7 @@ namespace BrivaVio
                     args_UIMet[0] = ObjectId;
                     ItemName = MethodName;
                     ItemType = ItemTypes.IsMethod;
-                    o.GetType().InvokeMember(MethodName, BindingFlags.InvokeMethod, null, o, args_UIMet);
+                    integration.GetType().InvokeMember(MethodName, BindingFlags.InvokeMethod, null, integration, args_UIMet);
                 }
                 catch (Exception exc)
                 {
@@ -561,7 +561,7 @@ namespace BrivaVio
             }
 
             // Обнуление ссылок на объекты.
-            o = null;
+            integration = null;
             DirectumApp = null;
             DirLogon = null;
 
