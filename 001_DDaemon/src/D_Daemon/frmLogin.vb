@@ -219,7 +219,6 @@ Public Class frmLogin
         Else
             txtDataBase.Enabled = False
             txtServer.Enabled = False
-            tmpSz.Height = 220
             ' With the designer layout this is 156 + 23 + 41 = 220.
             tmpSz.Height = btnShowHide.Top + btnShowHide.Height + 41
             Me.Size = tmpSz

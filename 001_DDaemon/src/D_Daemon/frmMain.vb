@@ -692,7 +692,7 @@ Public Class frmMain
             GC.Collect()
 
             Me.Text = "TalbeNex " & IIf(My.Settings.ShowServer, " - " & Trim(My.Settings.SQLServer) & "/" & Trim(My.Settings.DataBase) & " - ", "") & AppState.AppTitle
-            Me.TrayIcon.Text = ("TalbeNex " & AppState.AppTitle).ToString.PadRight(60).Trim
+            Me.TrayIcon.Text = ("TalbeNex " & AppState.AppTitle).PadRight(60).Trim
             AppState.IsStarted = False
         End If
 
